@@ -1,0 +1,65 @@
+Partial Class frm_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_ReadFlash As System.Windows.Forms.Button
+    Friend WithEvents txt_Flash As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmb_numberofbytes As System.Windows.Forms.ComboBox
+    Friend WithEvents btn_EraseAllFlash As System.Windows.Forms.Button
+    Friend WithEvents btn_DeleteFile As System.Windows.Forms.Button
+    Friend WithEvents TabControl As System.Windows.Forms.TabControl
+    Friend WithEvents File_manager As System.Windows.Forms.TabPage
+    Friend WithEvents Flash_Monitor As System.Windows.Forms.TabPage
+    Friend WithEvents btn_Directory As System.Windows.Forms.Button
+    Friend WithEvents btn_AddPlayFile As System.Windows.Forms.Button
+    Friend WithEvents btn_AddMenuFile As System.Windows.Forms.Button
+    Friend WithEvents OpenFileDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents Virtual_Files As System.Windows.Forms.TabPage
+    Friend WithEvents btn_SelectVirtual_PRG_File As System.Windows.Forms.Button
+    Friend WithEvents tmr_Startup As System.Windows.Forms.Timer
+    Friend WithEvents txt_Status As System.Windows.Forms.TextBox
+    Friend WithEvents Settings As System.Windows.Forms.TabPage
+    Friend WithEvents btn_SendVirtual_PRG_File As System.Windows.Forms.Button
+    Friend WithEvents txt_VirtualPrgFile As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmb_SettingFileMode As System.Windows.Forms.ComboBox
+    Friend WithEvents btn_WriteSettingsToEEPROM As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cmb_SettingComputerModel As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents SaveFileDialog As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents cmb_SettingFeedbackVolume As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_VersionInfoCassiopei As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txt_VersionInfoCassiopeiManager As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents TAP_control As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents btn_TAPStatus As System.Windows.Forms.Button
+    Friend WithEvents txt_TAP_status As System.Windows.Forms.TextBox
+    Friend WithEvents btn_TAPStop As System.Windows.Forms.Button
+    Friend WithEvents btn_TAPPlay As System.Windows.Forms.Button
+    Friend WithEvents btn_TAPRewind As System.Windows.Forms.Button
+    Friend WithEvents btn_TAPForward As System.Windows.Forms.Button
+    Friend WithEvents Timer_TAP As System.Windows.Forms.Timer
+    Friend WithEvents pbx_TapeAnimation As System.Windows.Forms.PictureBox
+    Friend WithEvents Timer_TAPanim As System.Windows.Forms.Timer
+    Friend WithEvents pbx_Datasette As System.Windows.Forms.PictureBox
+    Friend WithEvents btn_TAPPlay_2 As System.Windows.Forms.Button
+    Friend WithEvents btn_TAPStop_2 As System.Windows.Forms.Button
+    Friend WithEvents btn_TAPForward_2 As System.Windows.Forms.Button
+    Friend WithEvents btn_TAPRewind_2 As System.Windows.Forms.Button
+    Friend WithEvents btn_TAPEject As System.Windows.Forms.Button
+    Friend WithEvents btn_TAPRecord As System.Windows.Forms.Button
+    Friend WithEvents txt_Counter As System.Windows.Forms.TextBox
+    Friend WithEvents trk_TAPfile As System.Windows.Forms.TrackBar
+    Friend WithEvents txt_TAPfilename As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents btn_SelectVirtual_TAP_File As System.Windows.Forms.Button
+    Friend WithEvents txt_VirtualTapFile As System.Windows.Forms.TextBox
+
+End Class
