@@ -95,13 +95,14 @@ Namespace HIDLibrary
                     r(2) = CByte(level >> 8)
                     r(3) = CByte(level And &HFF)
                 Case &H41
-                    Array.Copy(Flash, Address(report, 2), r, 2, 32)
+                    Dim a As Integer = Address(report, 2)
+                    If a < Flash.Length Then Array.Copy(Flash, a, r, 2, Math.Min(32, Flash.Length - a))
                 Case &H43
                     Dim a As Integer = Address(report, 2)
-                    Array.Copy(Flash, a, r, 2, Math.Min(63, Flash.Length - a))
+                    If a < Flash.Length Then Array.Copy(Flash, a, r, 2, Math.Min(63, Flash.Length - a))
                 Case &H42
                     Dim a As Integer = Address(report, 2)
-                    Array.Copy(report, 5, Flash, a, Math.Min(58, Flash.Length - a))
+                    If a < Flash.Length Then Array.Copy(report, 5, Flash, a, Math.Min(58, Flash.Length - a))
                 Case &H51
                     If report(2) = 0 Then searchFrom = 0
                     selected = Nothing
