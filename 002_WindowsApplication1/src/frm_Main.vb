@@ -740,18 +740,6 @@ Public Class frm_Main
         If System.IO.Path.GetExtension(str_selectedfilename) <> ".prg" Then
             str_selectedfilename = str_selectedfilename & ".prg"
         End If
-        firstaddressstring = ListBox_FlashFiles.SelectedItem.Remove(0, 58)
-        firstaddressstring = firstaddressstring.Remove(4, firstaddressstring.Length - 4)
-        ' Parsed as hexadecimal, e.g. "1000" gives 4096. Convert throws on a non-hex field.
-        firstaddress = Convert.ToInt32(firstaddressstring, 16)
-        Debug.Print("firstaddressstring=" & firstaddressstring & " value=" & firstaddress)
-
-        Dim lastaddress As UInt32
-        Dim lastaddressstring As String
-        lastaddressstring = ListBox_FlashFiles.SelectedItem.Remove(0, 64)
-        lastaddressstring = lastaddressstring.Remove(4, lastaddressstring.Length - 4)
-        lastaddress = Convert.ToInt32(lastaddressstring, 16)
-        Debug.Print("lastaddressstring=" & lastaddressstring & " value=" & lastaddress)
 
         '****************
         '***   only go on if selected file type contains a user program loadable in memory
@@ -760,6 +748,18 @@ Public Class frm_Main
             (str_selectedtype <> "configprg(.PRG)")) Then
             MessageBox.Show("The selected file is not a .PRG file")
         Else
+            firstaddressstring = ListBox_FlashFiles.SelectedItem.Remove(0, 58)
+            firstaddressstring = firstaddressstring.Remove(4, firstaddressstring.Length - 4)
+            ' Parsed as hexadecimal, e.g. "1000" gives 4096. Convert throws on a non-hex field.
+            firstaddress = Convert.ToInt32(firstaddressstring, 16)
+            Debug.Print("firstaddressstring=" & firstaddressstring & " value=" & firstaddress)
+
+            Dim lastaddress As UInt32
+            Dim lastaddressstring As String
+            lastaddressstring = ListBox_FlashFiles.SelectedItem.Remove(0, 64)
+            lastaddressstring = lastaddressstring.Remove(4, lastaddressstring.Length - 4)
+            lastaddress = Convert.ToInt32(lastaddressstring, 16)
+            Debug.Print("lastaddressstring=" & lastaddressstring & " value=" & lastaddress)
 
             ' ******************* Allow user to select filename
             SaveFileDialog.ValidateNames = False
