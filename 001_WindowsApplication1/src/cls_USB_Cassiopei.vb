@@ -673,13 +673,14 @@ End Function
 
                 If (compressed = true) Then
                     ' &HC0 marks compressed data, and Read_FileInfo tests byte 45 for 1 to tell
-                    ' the two apart. Bytes 47-49 then carry the uncompressed size big-endian.
+                    ' the two apart. Bytes 47-49 carry the uncompressed size big-endian.
                     DataToDevice(45) = &HC0
                     DataToDevice(46) = frm_Main.clsTAP.Escapecode
                     obb = System.BitConverter.GetBytes(SourceFilesize)
                 Else
                     DataToDevice(45) = 1
                     DataToDevice(46) = 1
+                    obb = System.BitConverter.GetBytes(SourceFilesize)
                 end if
 
                 DataToDevice(47) = obb(2)

@@ -171,14 +171,11 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Private Sub ManagerOptions_CheckedChanged(sender As Object, e As EventArgs) Handles chk_CompressTapFiles.CheckedChanged, chk_ShowFilesForAllComputermodels.CheckedChanged, chk_RequestComputermodel.CheckedChanged
+    ' ****** Save User settings to setting file
+    Private Sub frm_Main_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         My.Settings.bln_CompressTapFiles = chk_CompressTapFiles.Checked
         My.Settings.bln_ShowFilesForAllComputermodels = chk_ShowFilesForAllComputermodels.Checked
         My.Settings.bln_RequestComputermodel = chk_RequestComputermodel.Checked
-    End Sub
-
-    ' ****** Save User settings to setting file
-    Private Sub frm_Main_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         My.Settings.Save()
     End Sub
 
@@ -613,7 +610,7 @@ Partial Public Class frm_Main
                 Dim count As Integer = Math.Min(63, flashsize - address)
                 backup.Write(clsUSB.DataFromDevice, 2, count)
                 address = address + count
-                If address Mod 4096 < 63 Then
+                If address Mod 65536 < 63 Then
                     PF.Value(address)
                     Application.DoEvents()
                 End If
