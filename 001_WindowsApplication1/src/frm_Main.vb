@@ -136,8 +136,11 @@ Partial Public Class frm_Main
         Next
         cmb_SettingComputerModel_PalNtsc.Items.AddRange(VideoSystemDefinition)
         For Each column As String In {"Index", "Size (blocks)", "Filename", "Filetype", "Computer model", "First address", "Last address", "Real size", "First block", "Date", "Time"}
-            ListView.Columns.Add(column, If(column = "Filename", 200, 85))
+            ListView.Columns.Add(column, 85)
         Next
+        ListView.Columns(2).Width = 200
+        ListView.Columns(3).Width = 190
+        ListView.Columns(4).Width = 140
         cmb_numberofbytes.SelectedIndex = 0
 
         ' ************** Screen setup
@@ -677,6 +680,8 @@ Partial Public Class frm_Main
         End If
     End Sub
 
+    Dim VirtualTapProgress As frm_ProgressBar
+
     ''' <summary>
     ''' Loads the TAP and lets Timer_TAP send it packet by packet, so the window stays usable.
     ''' </summary>
@@ -686,6 +691,9 @@ Partial Public Class frm_Main
             VirtualTapCounter = 0
             VirtualTapMode = 1
             txt_TAPfilename.Text = IO.Path.GetFileName(txt_VirtualTapFile.Text)
+            VirtualTapProgress = New frm_ProgressBar
+            VirtualTapProgress.Init("Sending the virtual TAP file", 0, clsTAP.Datasize)
+            VirtualTapProgress.Show()
             Timer_TAP.Enabled = True
         End If
     End Sub
@@ -702,9 +710,11 @@ Partial Public Class frm_Main
             End If
             VirtualTapCounter = counter
         Next
-        txt_TAP_status.Text = "Virtual TAP: " & Math.Min(VirtualTapCounter, clsTAP.Datasize) & " of " & clsTAP.Datasize & " bytes sent"
+        txt_TAP_status.Text = Math.Min(VirtualTapCounter, clsTAP.Datasize) & " / " & clsTAP.Datasize
+        VirtualTapProgress.Value(VirtualTapCounter)
         If VirtualTapMode = 0 Or VirtualTapCounter >= clsTAP.Datasize Then
             Timer_TAP.Enabled = False
+            VirtualTapProgress.Dispose()
             VirtualTapMode = 0
             Buttons_Enable()
         End If

@@ -333,7 +333,7 @@ Public Class DeviceManagerTests
                 Assert.Equal(tapfile, WindowsApplication1.My.MySettings.Default.str_UsedDirectLoadTapFile)
                 Click(form.btn_SendVirtual_TAP_File)
                 Pump(Function() form.btn_SendVirtual_TAP_File.Enabled)
-                Assert.Equal("Virtual TAP: 1004 of 1004 bytes sent", form.txt_TAP_status.Text)
+                Assert.Equal("1004 / 1004", form.txt_TAP_status.Text)
                 Assert.Equal("TAP file info", Shown.Last())
             End Sub)
     End Sub
