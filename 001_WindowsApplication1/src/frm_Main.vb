@@ -214,7 +214,13 @@ Partial Public Class frm_Main
         Next
     End Sub
 
+    ''' <summary>
+    ''' "Refresh directory and settings", as its tooltip says.
+    ''' </summary>
     Private Sub btn_Directory_Click(sender As Object, e As EventArgs) Handles btn_Directory.Click
+        Buttons_Disable()
+        Read_Settings()
+        Buttons_Enable()
         Read_Flash_Directory()
     End Sub
 
@@ -700,6 +706,8 @@ Partial Public Class frm_Main
 
     Private Sub Timer_TAP_Tick(sender As Object, e As EventArgs) Handles Timer_TAP.Tick
         Dim counter As UInt32
+        ' Off while this tick works, so a failure's message box does not let the next tick in.
+        Timer_TAP.Enabled = False
         ' A few packets a tick; Send_Virtual_TAP_Packet returns 0 when a packet failed.
         For packet As Integer = 1 To 16
             If VirtualTapCounter >= clsTAP.Datasize Then Exit For
@@ -713,10 +721,11 @@ Partial Public Class frm_Main
         txt_TAP_status.Text = Math.Min(VirtualTapCounter, clsTAP.Datasize) & " / " & clsTAP.Datasize
         VirtualTapProgress.Value(VirtualTapCounter)
         If VirtualTapMode = 0 Or VirtualTapCounter >= clsTAP.Datasize Then
-            Timer_TAP.Enabled = False
             VirtualTapProgress.Dispose()
             VirtualTapMode = 0
             Buttons_Enable()
+        Else
+            Timer_TAP.Enabled = True
         End If
     End Sub
 

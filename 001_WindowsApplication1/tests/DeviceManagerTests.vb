@@ -24,22 +24,8 @@ Public Class DeviceManagerTests
         form.chk_CompressTapFiles.Checked = False
         form.clsUSB.Write_Byte_To_EEPROM(2, 0)
         form.clsUSB.EraseAllFlash()
-        Click(form.btn_Settings)
         Click(form.btn_Directory)
         Return form
-    End Function
-
-    ''' <summary>
-    ''' A PRG file: load address $0801, then the given number of data bytes counting up from seed.
-    ''' </summary>
-    Private Shared Function Prg(name As String, length As Integer, seed As Byte) As String
-        Dim data(length + 1) As Byte
-        data(0) = 1
-        data(1) = 8
-        For i As Integer = 2 To length + 1
-            data(i) = CByte((seed + i) Mod 256)
-        Next
-        Return Temp_File(name, data)
     End Function
 
     ''' <summary>
@@ -103,7 +89,7 @@ Public Class DeviceManagerTests
                 Assert.Equal({"C64.TAP"}, Column(form, 2))
                 Assert.StartsWith("1 files found, free space = 2046 blocks", form.txt_Status.Text)
 
-                form.cmb_SettingComputerModel.SelectedIndex = 1
+                form.clsUSB.Write_Byte_To_EEPROM(2, 1)
                 Click(form.btn_Directory)
                 Assert.Equal({"VIC.PRG"}, Column(form, 2))
 

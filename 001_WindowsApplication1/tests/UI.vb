@@ -101,4 +101,17 @@ Public Module UI
         IO.File.WriteAllBytes(path, data)
         Return path
     End Function
+
+    ''' <summary>
+    ''' A PRG file: load address $0801, then the given number of data bytes counting up from seed.
+    ''' </summary>
+    Public Function Prg(name As String, length As Integer, seed As Byte) As String
+        Dim data(length + 1) As Byte
+        data(0) = 1
+        data(1) = 8
+        For i As Integer = 2 To length + 1
+            data(i) = CByte((seed + i) Mod 256)
+        Next
+        Return Temp_File(name, data)
+    End Function
 End Module

@@ -17,19 +17,6 @@ Public Class CpioManagerTests
         Return form
     End Function
 
-    ''' <summary>
-    ''' A PRG file: load address $0801, then the given number of data bytes counting up from seed.
-    ''' </summary>
-    Private Shared Function Prg(name As String, length As Integer, seed As Byte) As String
-        Dim data(length + 1) As Byte
-        data(0) = 1
-        data(1) = 8
-        For i As Integer = 2 To length + 1
-            data(i) = CByte((seed + i) Mod 256)
-        Next
-        Return Temp_File(name, data)
-    End Function
-
     Private Shared Function Empty_Flash() As frm_Main
         Dim form As frm_Main = Started()
         form.USB_CPIO.EraseAllFlash()
