@@ -218,9 +218,7 @@ Partial Public Class frm_Main
     ''' "Refresh directory and settings", as its tooltip says.
     ''' </summary>
     Private Sub btn_Directory_Click(sender As Object, e As EventArgs) Handles btn_Directory.Click
-        Buttons_Disable()
-        Read_Settings()
-        Buttons_Enable()
+        btn_Settings_Click(sender, e)
         Read_Flash_Directory()
     End Sub
 
@@ -293,14 +291,11 @@ Partial Public Class frm_Main
     ''' the C128 mode of operation. A stored value out of range restores the defaults.
     ''' </summary>
     Private Sub Read_Settings()
-        Dim adr As Byte
         Try
-            For adr = 0 To 4
-                Settings_Combos()(adr).SelectedIndex = clsUSB.Read_Byte_From_EEPROM(adr)
-            Next
+            Load_Settings_Combos()
             txt_C128_mode_of_operation.Text = clsUSB.Read_Byte_From_EEPROM(5).ToString("X2")
         Catch
-            For adr = 0 To 4
+            For adr As Byte = 0 To 4
                 clsUSB.Write_Byte_To_EEPROM(adr, 0)
             Next
             If MessageBox.Show("An error occurred during reading of EEPROM values." & vbNewLine &
@@ -308,11 +303,19 @@ Partial Public Class frm_Main
                                "Restore settings?",
                                Windows.Forms.MessageBoxButtons.YesNo,
                                MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                For adr = 0 To 4
-                    Settings_Combos()(adr).SelectedIndex = clsUSB.Read_Byte_From_EEPROM(adr)
-                Next
+                Load_Settings_Combos()
             End If
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Selects each setting's stored value; a value out of range throws.
+    ''' </summary>
+    Private Sub Load_Settings_Combos()
+        Dim combos As ComboBox() = Settings_Combos()
+        For adr As Byte = 0 To 4
+            combos(adr).SelectedIndex = clsUSB.Read_Byte_From_EEPROM(adr)
+        Next
     End Sub
 
     Private Sub btn_Settings_Click(sender As Object, e As EventArgs) Handles btn_Settings.Click
@@ -327,8 +330,9 @@ Partial Public Class frm_Main
     ''' </summary>
     Private Sub btn_WriteSettingsToEEPROM_Click(sender As Object, e As EventArgs) Handles btn_WriteSettingsToEEPROM.Click
         Buttons_Disable()
+        Dim combos As ComboBox() = Settings_Combos()
         For adr As Byte = 0 To 4
-            clsUSB.Write_Byte_To_EEPROM(adr, CByte(Math.Max(Settings_Combos()(adr).SelectedIndex, 0)))
+            clsUSB.Write_Byte_To_EEPROM(adr, CByte(Math.Max(combos(adr).SelectedIndex, 0)))
         Next
         Read_Settings()
 
@@ -509,7 +513,7 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Makes the device start the selected file: a file mode that fits its type, and its index.
     ''' </summary>
-    Friend Sub UseThisFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UseThisFileToolStripMenuItem.Click
+    Private Sub UseThisFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UseThisFileToolStripMenuItem.Click
         If ListView.SelectedItems.Count = 0 Then Exit Sub
         Dim tag As Byte() = CType(ListView.SelectedItems(0).Tag, Byte())
         Dim mode As Integer
@@ -691,7 +695,7 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Loads the TAP and lets Timer_TAP send it packet by packet, so the window stays usable.
     ''' </summary>
-    Friend Sub btn_SendVirtual_TAP_File_Click(sender As Object, e As EventArgs) Handles btn_SendVirtual_TAP_File.Click
+    Private Sub btn_SendVirtual_TAP_File_Click(sender As Object, e As EventArgs) Handles btn_SendVirtual_TAP_File.Click
         If File_Selected(txt_VirtualTapFile.Text) AndAlso clsTAP.Init_TAP_file(txt_VirtualTapFile.Text, False) Then
             Buttons_Disable()
             VirtualTapCounter = 0

@@ -7,11 +7,7 @@ Public Class DeviceManagerTests
 
     Private Shared Function Started() As frm_Main
         Dim form As frm_Main = WindowsApplication1.My.MyProject.Forms.frm_Main
-        If Not form.Visible Then
-            form.Show()
-            Pump(Function() form.btn_AddMenuFile.Enabled)
-        End If
-        Return form
+        Return Start(form, Function() form.btn_AddMenuFile.Enabled)
     End Function
 
     ''' <summary>

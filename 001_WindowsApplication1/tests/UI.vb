@@ -80,6 +80,18 @@ Public Module UI
     End Sub
 
     ''' <summary>
+    ''' Shows the program's main form as the program starts it (Load, then tmr_Startup), once, and
+    ''' waits until the start sequence has enabled the buttons.
+    ''' </summary>
+    Public Function Start(Of T As Form)(form As T, started As Func(Of Boolean)) As T
+        If Not form.Visible Then
+            form.Show()
+            Pump(started)
+        End If
+        Return form
+    End Function
+
+    ''' <summary>
     ''' Lets the program's timers and events run until the condition holds (10 s at most).
     ''' </summary>
     Public Sub Pump(condition As Func(Of Boolean))

@@ -5,16 +5,9 @@ Imports WindowsApplication1
 ''' </summary>
 Public Class CpioManagerTests
 
-    ''' <summary>
-    ''' The program's main form, started as the program starts it (Load, then tmr_Startup).
-    ''' </summary>
     Private Shared Function Started() As frm_Main
         Dim form As frm_Main = WindowsApplication1.My.MyProject.Forms.frm_Main
-        If Not form.Visible Then
-            form.Show()
-            Pump(Function() form.btn_AddFile.Enabled)
-        End If
-        Return form
+        Return Start(form, Function() form.btn_AddFile.Enabled)
     End Function
 
     Private Shared Function Empty_Flash() As frm_Main
