@@ -42,6 +42,8 @@ Public Class cls_TAP_file
                 CompressedFilesize = clsCompress.CompressedFilesize
                 CompressionFactor = clsCompress.CompressionFactor
                 Escapecode = clsCompress.Escapecode
+            Else
+                Compressed = False
             End If
         Else
             Compressed = False
@@ -55,6 +57,11 @@ Public Class cls_TAP_file
                 Datasize = Filesize - 16
                 .Position = 0
             End With
+            If Filesize < 16 Then
+                MessageBox.Show("TAP file request denied !" & vbCrLf & "The file is shorter than a TAP header.", "TAP not supported", MessageBoxButtons.OK)
+                Init_TAP_file = False
+                Exit Function
+            End If
 
             Using BIN_reader As BinaryReader = New BinaryReader(BIN_File)
                 With BIN_reader
@@ -118,7 +125,7 @@ Public Class cls_TAP_file
                         Exit Function
                     End If
                     ' The magic word must match all 12 characters exactly.
-                    If Not MagicWord = "C64-TAPE-RAW" Or Val(Version) > 1 Then
+                    If Not MagicWord = "C64-TAPE-RAW" Or vers > 1 Then
                         MessageBox.Show("TAP file request denied !" & vbCrLf & "Contact the distributor of this program for more information", "TAP not supported", MessageBoxButtons.OK)
                         Init_TAP_file = False
                         Exit Function

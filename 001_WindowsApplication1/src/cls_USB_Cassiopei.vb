@@ -59,7 +59,7 @@ Public Class cls_USB_Cassiopei
         Catch ex As Exception
             DisplayException("USB-IO", ex)
             USIB_IO_error = True
-            retval = True
+            retval = False
         End Try
         Return (retval)
     End Function
@@ -370,7 +370,7 @@ Public Class cls_USB_Cassiopei
             DataToDevice(0) = &H0       ' first byte is reportID, irrelevant here
             DataToDevice(1) = &H53
 
-            If (SendDataToDevice() And GetDataFromDevice() And (DataFromDevice(1) <> &H53)) Then
+            If Not (SendDataToDevice() And GetDataFromDevice() And (DataFromDevice(1) = &H53)) Then
                 Debug.Print("1="+DataFromDevice(1).ToString("X2"))
                 MessageBox.Show("File extraction has not received the expected response of the slave device", "Problem during extraction of file", MessageBoxButtons.OK)
                 retvalue = False
@@ -430,9 +430,10 @@ Public Class cls_USB_Cassiopei
             Debug.Print("Delete succesfull")
         Else
             MessageBox.Show("Delete has not received the expected response of the slave device", "Problem during deleting of file", MessageBoxButtons.OK)
+            fs = False
         End If
         PF.Dispose()
-        Return (true)
+        Return (fs)
     End Function
 
 
@@ -481,7 +482,7 @@ Public Class cls_USB_Cassiopei
     ' The result is a byte count and a multiple of &H0FFC, not a block count. 100 bytes gives 2
     ' packets (126), padding 26 and 100+&H2C+26 = 170, so one block and 4092. 5000 bytes gives 80
     ' packets, padding 40 and 5084, so 8184.
-    if ((filesize + &H2C + 1 + extra_padding) mod  &H0FFC = 0) then
+    if ((filesize + &H2C + extra_padding) mod  &H0FFC = 0) then
         totaldatasize_incl_overhead = ((filesize + &H2C + extra_padding) \  &H0FFC) * &H0FFC
     else
         totaldatasize_incl_overhead = ((filesize + &H2C  + extra_padding)\  &H0FFC +  1) * &H0FFC
@@ -1098,6 +1099,7 @@ End Function
             ' fa*4096 as a big-endian 24-bit address. Block 3 reads $003000, which is 0,$30,0.
             ret = Read_32Bytes_From_Flash(bbb(2), bbb(1), bbb(0))
             If (ret = False) Then
+                PF.Dispose()
                 Exit Sub
             End If
             b2 = DataFromDevice(2)
@@ -1127,6 +1129,7 @@ End Function
             ' there is a systemfile area and we must read the total block requested size
             ret = Read_32Bytes_From_Flash(0, 0, 0)
             If (ret = False) Then
+                PF.Dispose()
                 Exit Sub
             End If
             b2 = DataFromDevice(38)
@@ -1254,7 +1257,7 @@ End Function
                         ' has a zero low byte. Block 5 = $005000 sends $00,$50.
                         DataToDevice(2) = bbb(2)
                         DataToDevice(3) = bbb(1)
-                        If (SendDataToDevice() And GetDataFromDevice() And (DataFromDevice(1) <> &HF1)) Then
+                        If Not (SendDataToDevice() And GetDataFromDevice() And (DataFromDevice(1) = &HF1)) Then
                             MessageBox.Show("Erase block command has not received the expected response of the slave device", "Aborting operation", MessageBoxButtons.OK)
                             Exit Sub
                         End If

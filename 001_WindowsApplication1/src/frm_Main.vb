@@ -295,14 +295,14 @@ Partial Public Class frm_Main
             Load_Settings_Combos()
             txt_C128_mode_of_operation.Text = clsUSB.Read_Byte_From_EEPROM(5).ToString("X2")
         Catch
-            For adr As Byte = 0 To 4
-                clsUSB.Write_Byte_To_EEPROM(adr, 0)
-            Next
             If MessageBox.Show("An error occurred during reading of EEPROM values." & vbNewLine &
                                "Restore settings to default?",
                                "Restore settings?",
                                Windows.Forms.MessageBoxButtons.YesNo,
                                MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+                For adr As Byte = 0 To 4
+                    clsUSB.Write_Byte_To_EEPROM(adr, 0)
+                Next
                 Load_Settings_Combos()
             End If
         End Try

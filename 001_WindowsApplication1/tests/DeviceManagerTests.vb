@@ -148,6 +148,23 @@ Public Class DeviceManagerTests
                 Choose(form.SaveFileDialog, extracted)
                 Click(form.ExtractFileToolStripMenuItem)
                 Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(extracted))
+
+                ' 24507 bytes in 389 whole packets, with 44 bytes of overhead, end one byte short of 6 blocks.
+                form.clsUSB.Send_user_File(Prg("long.prg", 24505, 0), 2)
+                Click(form.btn_Directory)
+                row = form.ListView.Items.Cast(Of ListViewItem)().Single(Function(item) item.SubItems(2).Text = "LONG.PRG")
+                Assert.Equal("6", row.SubItems(1).Text)
+
+                ' The device is gone mid-extraction: a failure, and no made-up data in the file.
+                Shown.Clear()
+                Unplug_Soon(form.clsUSB.HIDDUT)
+                Try
+                    Assert.False(form.Extract_File(row, extracted))
+                Finally
+                    form.clsUSB.HIDDUT.Open()
+                End Try
+                Assert.Equal({"Problem during extraction of file"}, Shown.ToArray())
+                Assert.True(New IO.FileInfo(extracted).Length < 24507)
             End Sub)
     End Sub
 
@@ -321,11 +338,16 @@ Public Class DeviceManagerTests
     End Sub
 
     <Fact>
-    Public Sub TAP_with_a_wrong_magic_word_is_refused()
+    Public Sub TAP_with_a_wrong_magic_word_or_an_unknown_version_is_refused()
         Run(Sub()
                 Dim form As frm_Main = Started()
                 Assert.False(form.clsTAP.Init_TAP_file(Tap("bad.tap", "C64-TAPE-BAD", 10), False))
-                Assert.Equal({"TAP file info", "TAP not supported"}, Shown.ToArray())
+                Dim version5 As String = Tap("v5.tap", "C64-TAPE-RAW", 10)
+                Dim data As Byte() = IO.File.ReadAllBytes(version5)
+                data(12) = 5
+                IO.File.WriteAllBytes(version5, data)
+                Assert.False(form.clsTAP.Init_TAP_file(version5, False))
+                Assert.Equal({"TAP file info", "TAP not supported", "TAP file info", "TAP not supported"}, Shown.ToArray())
             End Sub)
     End Sub
 

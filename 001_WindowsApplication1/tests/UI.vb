@@ -104,6 +104,18 @@ Public Module UI
     End Sub
 
     ''' <summary>
+    ''' Closes the device at the program's next pause for events, as if it were pulled out then.
+    ''' </summary>
+    Public Sub Unplug_Soon(device As HIDLibrary.HidDevice)
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 1}
+        AddHandler timer.Tick, Sub()
+                                   timer.Dispose()
+                                   device.IsOpen = False
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>
     ''' A new file in the temp folder with the given bytes.
     ''' </summary>
     Public Function Temp_File(name As String, data As Byte()) As String
