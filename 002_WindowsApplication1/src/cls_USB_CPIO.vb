@@ -388,58 +388,57 @@ Public Class cls_USB_CPIO
             'start at the first address of the file
             Dim address_no_ul As UInt32 = firstaddress
 
-            ' Declare a FileStream object.
-            Dim outfile As System.IO.FileStream
-            ' create the output file
-            outfile = New System.IO.FileStream(name_string, System.IO.FileMode.Create)
-            ' write the two low bytes of the start address in front of the data
-            Dim ByteArray() As Byte = BitConverter.GetBytes(firstaddress)
-            ' Only the low 16 bits of firstaddress are kept. On little-endian machines
-            ' BitConverter puts the low byte first.
-            outfile.WriteByte(ByteArray(0))
-            outfile.WriteByte(ByteArray(1))
+            ' create the output file; Using closes it also when a USB call throws
+            Using outfile As New System.IO.FileStream(name_string, System.IO.FileMode.Create)
+                ' write the two low bytes of the start address in front of the data
+                Dim ByteArray() As Byte = BitConverter.GetBytes(firstaddress)
+                ' Only the low 16 bits of firstaddress are kept. On little-endian machines
+                ' BitConverter puts the low byte first.
+                outfile.WriteByte(ByteArray(0))
+                outfile.WriteByte(ByteArray(1))
 
-            While address_no_ul < lastaddress
-                'get the data from the spi rom
-                DataToDevice(0) = 0
-                DataToDevice(1) = 83
-                ' Command 83 carries no file name. Each reply is taken as the next 63 bytes, at
-                ' indices 2 to 64, of the file the search left selected.
-                If SendDataToDevice() And GetDataFromDevice() And Not DataFromDevice(1) = 83 Then
-                    Debug.Print("1=" + DataFromDevice(1).ToString("X2"))
-                    MessageBox.Show("File extraction has not received the expected response of the slave device", "Problem during extraction of file", MessageBoxButtons.OK)
-                    outfile.Close()
-                    Return (False)
-                End If
-
-                For ix = 0 To 62
-
-                    If address_no_ul = lastaddress Then
+                While address_no_ul < lastaddress
+                    'get the data from the spi rom
+                    DataToDevice(0) = 0
+                    DataToDevice(1) = 83
+                    ' Command 83 carries no file name. Each reply is taken as the next 63 bytes, at
+                    ' indices 2 to 64, of the file the search left selected.
+                    If Not (SendDataToDevice() And GetDataFromDevice() And DataFromDevice(1) = 83) Then
+                        Debug.Print("1=" + DataFromDevice(1).ToString("X2"))
+                        MessageBox.Show("File extraction has not received the expected response of the slave device", "Problem during extraction of file", MessageBoxButtons.OK)
                         outfile.Close()
                         Return (False)
                     End If
 
-                    outfile.WriteByte(DataFromDevice(2 + ix))
-                    address_no_ul = address_no_ul + 1
-                    ' The bar maximum is lastaddress - firstaddress, one step per byte written.
-                    frm_Main.ProgressBar1.Value = frm_Main.ProgressBar1.Value + 1
-                Next
+                    For ix = 0 To 62
 
-                ' DoEvents lets other UI events run between packets. Any handler that sends a
-                ' device command at this point would overwrite the shared buffers mid-transfer.
-                Application.DoEvents()
-            End While
+                        If address_no_ul = lastaddress Then
+                            outfile.Close()
+                            Return (True)
+                        End If
 
-            ' close the output file
-            outfile.Close()
+                        outfile.WriteByte(DataFromDevice(2 + ix))
+                        address_no_ul = address_no_ul + 1
+                        ' The bar maximum is lastaddress - firstaddress, one step per byte written.
+                        frm_Main.ProgressBar1.Value = frm_Main.ProgressBar1.Value + 1
+                    Next
+
+                    ' DoEvents lets other UI events run between packets. Any handler that sends a
+                    ' device command at this point would overwrite the shared buffers mid-transfer.
+                    Application.DoEvents()
+                End While
+
+                ' close the output file
+                outfile.Close()
+            End Using
         End If
 
         Extract_file = file_found
     End Function
 
     ''' <summary>
-    ''' Finds the file the same way Extract_file does, then sends command 82. Returns True whenever
-    ''' the line was found, even if the delete reply is wrong; that case only shows a message.
+    ''' Finds the file the same way Extract_file does, then sends command 82. Returns True when the
+    ''' line was found and the device confirmed the delete.
     ''' </summary>
     Function Delete_file(ByVal info_string As String) As Boolean
         'this function deletes file in the file arrangement from an undefined device
@@ -479,6 +478,7 @@ Public Class cls_USB_CPIO
                 Debug.Print("Delete succesfull")
             Else
                 MessageBox.Show("Delete has not received the expected response of the slave device", "Problem during deleting of file", MessageBoxButtons.OK)
+                file_found = False
             End If
         End If
 
@@ -545,7 +545,7 @@ Public Class cls_USB_CPIO
                 Dim number_of_blocks As Long
                 ' Example: a 1002-byte file with 8 padding bytes gives 1054, which is sent as 4092
                 ' and listed by Read_FileInfo as 1 block.
-                If ((filesize + 44 + 1 + extra_padding) Mod 4092) = 0 Then
+                If ((filesize + 44 + extra_padding) Mod 4092) = 0 Then
                     number_of_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
                 Else
                     number_of_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
@@ -714,7 +714,7 @@ Public Class cls_USB_CPIO
                 Next
 
                 Dim number_of_blocks As Long
-                If ((filesize + 44 + 1 + extra_padding) Mod 4092) = 0 Then
+                If ((filesize + 44 + extra_padding) Mod 4092) = 0 Then
                     number_of_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
                 Else
                     number_of_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
@@ -826,7 +826,7 @@ Public Class cls_USB_CPIO
                 Next
 
                 Dim number_of_blocks As Long
-                If ((filesize + 44 + 1 + extra_padding) Mod 4092) = 0 Then
+                If ((filesize + 44 + extra_padding) Mod 4092) = 0 Then
                     number_of_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
                 Else
                     number_of_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
@@ -951,7 +951,7 @@ Public Class cls_USB_CPIO
                 Next
 
                 Dim number_of_blocks As Long
-                If ((filesize + 44 + 1 + extra_padding) Mod 4092) = 0 Then
+                If ((filesize + 44 + extra_padding) Mod 4092) = 0 Then
                     number_of_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
                 Else
                     number_of_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092

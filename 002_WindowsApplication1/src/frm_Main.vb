@@ -306,6 +306,9 @@ Public Class frm_Main
         ' **** Reset results from last Flash read directory command
         '
         ListBox_FlashFiles.Items.Clear()
+        ' No row is selected after the clear, so delete and extract come back disabled.
+        DeleteButtonState = False
+        ExtractButtonState = False
 
         ' The order of the type codes here fixes the order of rows in the list box. Each call
         ' restarts its two-digit index at 00, so the index is only unique within one type.
@@ -894,21 +897,20 @@ Public Class frm_Main
             cmb_SettingComputerModel.SelectedIndex = USB_CPIO.Read_Byte_From_EEPROM(2)
             cmb_SettingFeedbackVolume.SelectedIndex = USB_CPIO.Read_Byte_From_EEPROM(3)
         Catch
-            ' *************** Write default settings fort this Cassiopei to EEPROM 
-            USB_CPIO.Write_Byte_To_EEPROM(0, 0)
-            ' Together with the write above, bytes 0 to 3 are reset to 0 before the user is asked.
-            ' Answering No still leaves these values in EEPROM. The question only decides whether
-            ' the combo boxes are reloaded.
-            USB_CPIO.Write_Byte_To_EEPROM(1, 0)
-            USB_CPIO.Write_Byte_To_EEPROM(2, 0)
-            USB_CPIO.Write_Byte_To_EEPROM(3, 0)
-
             ' *************** Ask user for confirmation
             If MessageBox.Show("An error occurred during reading of EEPROM values." & vbNewLine &
                                 "Restore settings to default?",
                                    "Restore settings?",
                                    Windows.Forms.MessageBoxButtons.YesNo,
                                    MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+
+                ' *************** Write default settings fort this Cassiopei to EEPROM
+                ' Bytes 0 to 3 are reset to 0 only after Yes; No leaves the device's settings as
+                ' they are.
+                USB_CPIO.Write_Byte_To_EEPROM(0, 0)
+                USB_CPIO.Write_Byte_To_EEPROM(1, 0)
+                USB_CPIO.Write_Byte_To_EEPROM(2, 0)
+                USB_CPIO.Write_Byte_To_EEPROM(3, 0)
 
                 ' *********************** Restore settings visually on screen
                 '
