@@ -104,7 +104,8 @@ Public Module UI
     End Sub
 
     ''' <summary>
-    ''' Closes the device at the program's next pause for events, as if it were pulled out then.
+    ''' Closes the device at the program's next pause for events (its timer is due by then), as if
+    ''' it were pulled out then.
     ''' </summary>
     Public Sub Unplug_Soon(device As HIDLibrary.HidDevice)
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 1}
@@ -113,6 +114,7 @@ Public Module UI
                                    device.IsOpen = False
                                End Sub
         timer.Start()
+        Thread.Sleep(5)
     End Sub
 
     ''' <summary>
