@@ -156,13 +156,7 @@ Public Class DeviceManagerTests
                 Assert.Equal("6", row.SubItems(1).Text)
 
                 ' The device is gone mid-extraction: a failure, and no made-up data in the file.
-                Shown.Clear()
-                Unplug_Soon(form.clsUSB.HIDDUT)
-                Try
-                    Assert.False(form.Extract_File(row, extracted))
-                Finally
-                    form.clsUSB.HIDDUT.Open()
-                End Try
+                Assert.False(Unplugged(form.clsUSB.HIDDUT, Function() form.Extract_File(row, extracted)))
                 Assert.Equal({"Problem during extraction of file"}, Shown.ToArray())
                 Assert.True(New IO.FileInfo(extracted).Length < 24507)
             End Sub)

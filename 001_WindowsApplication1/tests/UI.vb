@@ -104,10 +104,10 @@ Public Module UI
     End Sub
 
     ''' <summary>
-    ''' Closes the device at the program's next pause for events (its timer is due by then), as if
-    ''' it were pulled out then.
+    ''' Runs the job with the device pulled out at the job's first pause for events (the timer is
+    ''' due by then), and plugs it back in after. Shown keeps only the job's dialogs.
     ''' </summary>
-    Public Sub Unplug_Soon(device As HIDLibrary.HidDevice)
+    Public Function Unplugged(device As HIDLibrary.HidDevice, job As Func(Of Boolean)) As Boolean
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 1}
         AddHandler timer.Tick, Sub()
                                    timer.Dispose()
@@ -115,7 +115,13 @@ Public Module UI
                                End Sub
         timer.Start()
         Thread.Sleep(5)
-    End Sub
+        Shown.Clear()
+        Try
+            Return job()
+        Finally
+            device.Open()
+        End Try
+    End Function
 
     ''' <summary>
     ''' A new file in the temp folder with the given bytes.

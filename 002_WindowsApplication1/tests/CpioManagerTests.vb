@@ -64,16 +64,11 @@ Public Class CpioManagerTests
                 Choose(form.SaveFileDialog, extracted)
                 Click(form.btn_ExtractFile)
                 Assert.Equal(IO.File.ReadAllBytes(second), IO.File.ReadAllBytes(extracted))
-                Assert.True(form.USB_CPIO.Extract_file(Rows(form)(1).Remove(0, 5), extracted, &H801, &H8C9))
+                Dim entry As String = Rows(form)(1).Remove(0, 5)
+                Assert.True(form.USB_CPIO.Extract_file(entry, extracted, &H801, &H8C9))
 
                 ' The device is gone mid-extraction: a failure, and no made-up data in the file.
-                Shown.Clear()
-                Unplug_Soon(form.USB_CPIO.HIDDUT)
-                Try
-                    Assert.False(form.USB_CPIO.Extract_file(Rows(form)(1).Remove(0, 5), extracted, &H801, &H8C9))
-                Finally
-                    form.USB_CPIO.HIDDUT.Open()
-                End Try
+                Assert.False(Unplugged(form.USB_CPIO.HIDDUT, Function() form.USB_CPIO.Extract_file(entry, extracted, &H801, &H8C9)))
                 Assert.Equal({"Problem during extraction of file"}, Shown.ToArray())
                 Assert.True(New IO.FileInfo(extracted).Length < 202)
 
