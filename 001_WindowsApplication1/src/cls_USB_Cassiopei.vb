@@ -23,7 +23,7 @@ Public Class cls_USB_Cassiopei
     ''' send and read returns False without touching the device, and calling Initialize again does
     ''' not reset it.
     ''' </summary>
-    Private USIB_IO_error As Boolean = False
+    Private USB_IO_error As Boolean = False
     Public DataToDevice(65) As Byte            ' byte array for sending data to device
     Public DataFromDevice(65) As Byte          ' byte array for receiving data from device
     Public FileInfo_BlockSize As UInteger      ' system entry
@@ -53,12 +53,12 @@ Public Class cls_USB_Cassiopei
                 End If
             Else
                 ' For some reason we can't find the device
-                USIB_IO_error = True
+                USB_IO_error = True
                 retval = False
             End If
         Catch ex As Exception
             DisplayException("USB-IO", ex)
-            USIB_IO_error = True
+            USB_IO_error = True
             retval = False
         End Try
         Return (retval)
@@ -66,7 +66,7 @@ Public Class cls_USB_Cassiopei
 
 
     Public Function SendDataToDevice() As Boolean
-        If (USIB_IO_error) Then
+        If (USB_IO_error) Then
             Return (False)
         End If
 
@@ -88,7 +88,7 @@ Public Class cls_USB_Cassiopei
         Dim Data As HidDeviceData
         Dim counter As Integer
 
-        If (USIB_IO_error) Then
+        If (USB_IO_error) Then
             Return (False)
         End If
 
@@ -188,7 +188,7 @@ Public Class cls_USB_Cassiopei
     End Function
 
 
-    Public Function Read_RemaningSpace() As UInteger
+    Public Function Read_RemainingSpace() As UInteger
         DataToDevice(0) = &H0           ' first byte is reportID, irrelevant here
         DataToDevice(1) = &H5
         If SendDataToDevice() And GetDataFromDevice() And (DataFromDevice(1) = &H5) Then

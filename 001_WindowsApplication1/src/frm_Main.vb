@@ -248,7 +248,7 @@ Partial Public Class frm_Main
         Next
 
         ' The free space comes back in 4096-byte blocks.
-        Dim int_freespace As Integer = CInt(clsUSB.Read_RemaningSpace())
+        Dim int_freespace As Integer = CInt(clsUSB.Read_RemainingSpace())
         FreeSpaceOnCassiopei = int_freespace * 4096
         txt_Status.Text = ListView.Items.Count & " files found, free space = " & int_freespace & " blocks or " & FreeSpaceOnCassiopei & " Bytes"
 

@@ -19,7 +19,7 @@ Public Class cls_USB_CPIO
     ''' Set when no device is found or enumeration throws. Nothing in this class clears it, so every
     ''' later send and read returns False until the program restarts.
     ''' </summary>
-    Dim USIB_IO_error As Boolean = False
+    Dim USB_IO_error As Boolean = False
 
     ' the data to/from the device
     Public DataToDevice(0 To 65) As Byte
@@ -49,7 +49,7 @@ Public Class cls_USB_CPIO
                 HIDDUT = HidDeviceList(0)
                 If Not HIDDUT.IsOpen Then HIDDUT.Open()
             Else
-                USIB_IO_error = True
+                USB_IO_error = True
                 Initialize = False
                 MessageBox.Show("Solve problem then restart program, untill then all USB-IO related action are disabled." + vbNewLine + vbNewLine +
                                 "Possible causes/sollutions for this problem: " + vbNewLine + vbTab +
@@ -60,7 +60,7 @@ Public Class cls_USB_CPIO
 
         Catch ex As Exception
             DisplayException("USB-IO", ex)
-            USIB_IO_error = True
+            USB_IO_error = True
             Initialize = True
             Throw
         End Try
@@ -72,7 +72,7 @@ Public Class cls_USB_CPIO
     ''' recorded earlier or the device is closed. Write exceptions are shown and rethrown.
     ''' </summary>
     Public Function SendDataToDevice() As Boolean
-        If USIB_IO_error Then Return (False)
+        If USB_IO_error Then Return (False)
 
         Try
             If HIDDUT.IsOpen Then
@@ -89,7 +89,7 @@ Public Class cls_USB_CPIO
     End Function
 
     Public Function GetDataFromDevice() As Boolean
-        If USIB_IO_error Then Return (False)
+        If USB_IO_error Then Return (False)
 
         Try
             If HIDDUT.IsOpen Then
@@ -219,8 +219,8 @@ Public Class cls_USB_CPIO
         End If
     End Function
 
-    Function Read_RemaningSpace() As UInt32
-        ' this function returns the number of remaning bytes in the depository
+    Function Read_RemainingSpace() As UInt32
+        ' this function returns the number of remaining 4096-byte blocks in the depository
         DataToDevice(0) = 0
         DataToDevice(1) = 5
         ' And evaluates all three operands, so GetDataFromDevice runs even when the send returns

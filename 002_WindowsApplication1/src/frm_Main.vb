@@ -323,7 +323,7 @@ Public Class frm_Main
         int_totalbytesfound = int_totalbytesfound + Read_Flash_Directory_files_of_type(32)
 
         ' The free space comes back in 4096-byte blocks.
-        Dim int_freespace As Integer = USB_CPIO.Read_RemaningSpace
+        Dim int_freespace As Integer = USB_CPIO.Read_RemainingSpace
         ' Byte value used by the add-file size check, e.g. 100 free blocks gives 409600 bytes. It
         ' stays 0 until the first directory read, so before that every file is rejected as too
         ' large.
