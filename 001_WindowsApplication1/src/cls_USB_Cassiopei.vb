@@ -203,16 +203,16 @@ Public Class cls_USB_Cassiopei
 
     Public Function Read_FileInfo(search_mode As Byte, search_type As Byte) As Boolean
         Dim FileInfo_FileSize As Integer
-        Dim FileInfo_PKrediet As String
+        Dim FileInfo_FileDate As String
         Dim FileInfo_FileTime As String
         Dim loopcount As Integer
         Dim arrayindex As Integer
-        Dim dd As Byte
-        Dim mm As Byte
-        Dim yy As Byte
+        Dim century As Byte
+        Dim year As Byte
+        Dim month As Byte
+        Dim day As Byte
         Dim hour As Byte
         Dim minute As Byte
-        Dim second As Byte
 
         ' Set before the query, so this field changes even when the query fails.
         FileInfo_CompModel = (search_type And &HF0) >> 4
@@ -243,20 +243,19 @@ Public Class cls_USB_Cassiopei
             ' rounds to nearest, not down.
             FileInfo_FileSize = CInt((DataFromDevice(35) * 65536 + DataFromDevice(36) * 256 + DataFromDevice(37)) / 4092)
 
-            ' Against the header the Send_ routines write (38 century, 39 year in century, 40
-            ' month, 41 day, 42 hour, 43 minute), these six variables hold those fields in that
-            ' order despite their names.
-            yy = DataFromDevice(38)
-            dd = DataFromDevice(39)
-            mm = DataFromDevice(40)
-            hour = DataFromDevice(41)
-            minute = DataFromDevice(42)
-            second = DataFromDevice(43)
+            ' The header the Send_ routines write: 38 century, 39 year in century, 40 month, 41
+            ' day, 42 hour, 43 minute.
+            century = DataFromDevice(38)
+            year = DataFromDevice(39)
+            month = DataFromDevice(40)
+            day = DataFromDevice(41)
+            hour = DataFromDevice(42)
+            minute = DataFromDevice(43)
 
             ' So the date string reads CCYY-MM-DD and the time string HH:MM for entries written by
             ' this class.
-            FileInfo_PKrediet =  yy.ToString("D2")+dd.ToString("D2")+"-"+mm.ToString("D2")+"-"+hour.ToString("D2")
-            FileInfo_FileTime =  minute.ToString("D2")+":"+second.ToString("D2")
+            FileInfo_FileDate =  century.ToString("D2")+year.ToString("D2")+"-"+month.ToString("D2")+"-"+day.ToString("D2")
+            FileInfo_FileTime =  hour.ToString("D2")+":"+minute.ToString("D2")
 
             FileInfo_BlockSize = FileInfo_FileSize
             FileInfo_Type = "systemf. (.SYS)"
@@ -264,7 +263,7 @@ Public Class cls_USB_Cassiopei
             ' gives the last byte: load $0801 with an 18-byte file stores $0811 and shows $0810.
             FileInfo_AdrLast =  "$" & (CInt(DataFromDevice(47) + DataFromDevice(48) * 256 - 1)).ToString("X4")
             FileInfo_AdrFirst =  "$" & (CInt(DataFromDevice(49) + DataFromDevice(50) * 256)).ToString("X4")
-            FileInfo_Date = FileInfo_PKrediet
+            FileInfo_Date = FileInfo_FileDate
             FileInfo_Time = FileInfo_FileTime
             ' 51-52 are big-endian and the appended "00" shows them as a 24-bit address. $01,$20
             ' shows as $012000.

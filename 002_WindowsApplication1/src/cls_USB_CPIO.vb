@@ -282,18 +282,18 @@ Public Class cls_USB_CPIO
                 filesize = CInt((DataFromDevice(35) * 65536 + DataFromDevice(36) * 256 + DataFromDevice(37)) / 4092)
 
 
-                Dim ad1 As Byte = DataFromDevice(38)
-                Dim ad2 As Byte = DataFromDevice(39)
-                Dim ad3 As Byte = DataFromDevice(40)
-                Dim ad4 As Byte = DataFromDevice(41)
-                Dim ad5 As Byte = DataFromDevice(42)
-                Dim ad6 As Byte = DataFromDevice(43)
+                Dim century As Byte = DataFromDevice(38)
+                Dim year As Byte = DataFromDevice(39)
+                Dim month As Byte = DataFromDevice(40)
+                Dim day As Byte = DataFromDevice(41)
+                Dim hour As Byte = DataFromDevice(42)
+                Dim minute As Byte = DataFromDevice(43)
 
                 ' Bytes 38 to 43 are century, two-digit year, month, day, hour and minute, as sent
                 ' by the upload methods. Century and year are joined so a four-digit year is
                 ' shown.
-                Dim date_string As String = ad1.ToString("D2") & ad2.ToString("D2") & "-" & ad3.ToString("D2") & "-" & ad4.ToString("D2")
-                Dim time_string As String = ad5.ToString("D2") & ":" & ad6.ToString("D2")
+                Dim date_string As String = century.ToString("D2") & year.ToString("D2") & "-" & month.ToString("D2") & "-" & day.ToString("D2")
+                Dim time_string As String = hour.ToString("D2") & ":" & minute.ToString("D2")
 
                 ' Only the requested search_type is formatted. For types with no case here, the
                 ' line is just the bare 32-character name.
