@@ -197,7 +197,7 @@ Public Class cls_USB_Cassiopei
             return( CType(DataFromDevice(2) + DataFromDevice(3)*256 , UInteger))
         Else
             MessageBox.Show("Problem reading file info (required for directory information)", "Problem during reading of file info", MessageBoxButtons.OK)
-            Return (0UL)
+            Return (0)
         End If
     End Function
 
@@ -239,7 +239,7 @@ Public Class cls_USB_Cassiopei
             Next loopcount
 
             ' The size field holds a byte total that is always a multiple of 4092, as built by
-            ' Calculate_FilesizeSizeInBlocks. Dividing gives blocks: $001FF8 = 8184 gives 2. CInt
+            ' Calculate_FilesizeInBlocks. Dividing gives blocks: $001FF8 = 8184 gives 2. CInt
             ' rounds to nearest, not down.
             FileInfo_FileSize = CInt((DataFromDevice(35) * 65536 + DataFromDevice(36) * 256 + DataFromDevice(37)) / 4092)
 
@@ -261,53 +261,53 @@ Public Class cls_USB_Cassiopei
             FileInfo_Type = "systemf. (.SYS)"
             ' Bytes 47-48 hold the little-endian end address, one past the last data byte. Minus 1
             ' gives the last byte: load $0801 with an 18-byte file stores $0811 and shows $0810.
-            FileInfo_AdrLast =  "$" & (CInt(DataFromDevice(47) + DataFromDevice(48) * 256 - 1)).ToString("X4")
-            FileInfo_AdrFirst =  "$" & (CInt(DataFromDevice(49) + DataFromDevice(50) * 256)).ToString("X4")
+            FileInfo_AdrLast =  "$" & (DataFromDevice(47) + DataFromDevice(48) * 256 - 1).ToString("X4")
+            FileInfo_AdrFirst =  "$" & (DataFromDevice(49) + DataFromDevice(50) * 256).ToString("X4")
             FileInfo_Date = FileInfo_FileDate
             FileInfo_Time = FileInfo_FileTime
             ' 51-52 are big-endian and the appended "00" shows them as a 24-bit address. $01,$20
             ' shows as $012000.
-            FileInfo_FirstBlock = "$" & (CInt(DataFromDevice(51) * 256 + DataFromDevice(52))).ToString("X4")+"00"
+            FileInfo_FirstBlock = "$" & (DataFromDevice(51) * 256 + DataFromDevice(52)).ToString("X4")+"00"
             FileInfo_RealSize = "-"
 
             ' The low nibble is the file type and the high nibble the model, as split above. Types
             ' without a case keep the default label and both addresses.
             Select Case (search_type And &HF)
                 Case 1
-                    FileInfo_Type = CByte(1).ToString("d2")+":systemfile (.SYS)"
+                    FileInfo_Type = "01:systemfile (.SYS)"
                     FileInfo_AdrFirst  = "-"
                     FileInfo_AdrLast  =  "-"
                 Case 15
-                    FileInfo_Type = CByte(15).ToString("d2")+":settingfile (.EEP)"
+                    FileInfo_Type = "15:settingfile (.EEP)"
                     FileInfo_AdrFirst  = "-"
                     FileInfo_AdrLast  =  "-"
                 Case 14
-                    FileInfo_Type = CByte(14).ToString("d2")+":configprogram (.PRG)"
+                    FileInfo_Type = "14:configprogram (.PRG)"
                 Case 2  ' type 02 = user file
-                    FileInfo_Type = CByte(2).ToString("d2")+":userfile (.PRG)"
+                    FileInfo_Type = "02:userfile (.PRG)"
                 Case 4 ' type 04 = tapefile
                     ' Send_TAP_File writes 1 here for plain data and &HC0 for compressed data.
                     If DataFromDevice(45) = 1 Then
-                        FileInfo_Type = CByte(4).ToString("d2")+":tapefile (.TAP)"
+                        FileInfo_Type = "04:tapefile (.TAP)"
                     Else
-                        FileInfo_Type = CByte(4).ToString("d2")+":tape compressed(.TAP)"
+                        FileInfo_Type = "04:tape compressed(.TAP)"
                     End if
                     ' A big-endian 24-bit length from bytes 47-49, the same order Send_TAP_File
                     ' and Send_DAT_File write it.
-                    FileInfo_RealSize = (CType(DataFromDevice(47) * 256*256 + DataFromDevice(48)*256 + DataFromDevice(49),Integer)).ToString
+                    FileInfo_RealSize = (DataFromDevice(47) * 256*256 + DataFromDevice(48)*256 + DataFromDevice(49)).ToString
                     FileInfo_AdrFirst  = "-"
                     FileInfo_AdrLast  =  "-"
                 Case 3 ' type 03 = vocabulary file
-                    FileInfo_Type = CByte(3).ToString("d2")+":vocabululary (.VOC)"
+                    FileInfo_Type = "03:vocabululary (.VOC)"
                     FileInfo_AdrFirst  = "-"
                     FileInfo_AdrLast  =  "-"
                 Case 5 ' type 05 = audiofile
-                    FileInfo_Type = CByte(5).ToString("d2")+":audiofile (.WAV)"
+                    FileInfo_Type = "05:audiofile (.WAV)"
                     FileInfo_AdrFirst  = "-"
                     FileInfo_AdrLast  =  "-"
                 case 6
-                    FileInfo_Type = CByte(6).ToString("d2")+":datafile (.DAT)"
-                    FileInfo_RealSize = (CType(DataFromDevice(47) * 256*256 + DataFromDevice(48)*256 + DataFromDevice(49),Integer)).ToString
+                    FileInfo_Type = "06:datafile (.DAT)"
+                    FileInfo_RealSize = (DataFromDevice(47) * 256*256 + DataFromDevice(48)*256 + DataFromDevice(49)).ToString
                     FileInfo_AdrFirst  = "-"
                     FileInfo_AdrLast  =  "-"
             End select
@@ -326,7 +326,7 @@ Public Class cls_USB_Cassiopei
         Dim RAMpointer As UInteger
         Dim present_index As Byte
         Dim retvalue As Boolean = False
-        Dim fs As String
+        Dim fs As Boolean
         Dim PRGFile As System.IO.FileStream
 
         Debug.Print("first address="+firstaddress.ToString+", last address="+lastaddress.ToString+", index="+index.ToString+", type="+type.ToString)
@@ -336,7 +336,7 @@ Public Class cls_USB_Cassiopei
         ' leave the device on entry number index, which the following command acts on.
         for a = 0 To index
             fs = Read_FileInfo(present_index, type)
-            if Not CBool(fs) Then
+            if Not(fs) Then
                 Debug.Print("Not enough files to reach the requested index")
                 return (false)
             End If
@@ -359,9 +359,9 @@ Public Class cls_USB_Cassiopei
         ' Only user files (low nibble 2) get the 2-byte little-endian load address in front, as a
         ' PRG file expects.
         If ((type And &HF) = 2) Then
-            Dim Filebased() As byte = BitConverter.GetBytes(firstaddress)
-            PRGFile.WriteByte(Filebased(0))
-            PRGFile.WriteByte(Filebased(1))
+            Dim firstaddressbytes() As byte = BitConverter.GetBytes(firstaddress)
+            PRGFile.WriteByte(firstaddressbytes(0))
+            PRGFile.WriteByte(firstaddressbytes(1))
         End If
 
         Do While Not done
@@ -464,7 +464,7 @@ Public Class cls_USB_Cassiopei
         Return (RealFileSize)
     End Function
 
-  Private Function Calculate_FilesizeSizeInBlocks(filesize As UInt32, payloadsize As UInt32) As UInt32
+  Private Function Calculate_FilesizeInBlocks(filesize As UInt32, payloadsize As UInt32) As UInt32
     dim totaldatasize_incl_overhead as uint32
     dim numberofpacketsneeded as UInt32
     dim extra_padding as UInt32
@@ -475,8 +475,8 @@ Public Class cls_USB_Cassiopei
     else
         numberofpacketsneeded =    filesize \ payloadsize + 1
     end if
-    Debug.Print("Transmitting the file using " & numberofpacketsneeded & " packages of " & Cint(&h3F) & " bytes each")
-    extra_padding  = (numberofpacketsneeded * &H3F - filesize)
+    Debug.Print("Transmitting the file using " & numberofpacketsneeded & " packages of " & payloadsize & " bytes each")
+    extra_padding  = (numberofpacketsneeded * payloadsize - filesize)
     Debug.Print("number of extra bytes added to the file (extra_padding bytes) are " & extra_padding)
     ' The result is a byte count and a multiple of &H0FFC, not a block count. 100 bytes gives 2
     ' packets (126), padding 26 and 100+&H2C+26 = 170, so one block and 4092. 5000 bytes gives 80
@@ -493,7 +493,7 @@ End Function
 
     Public Sub Send_user_File(filepath As String, filetype As Byte)
         Dim aa As Byte
-        Dim FileToSearch As String
+        Dim EntryFilename As String
         Dim PF As frm_ProgressBar
         Dim filesizeinblocks As Long
         Dim bb As Byte
@@ -503,11 +503,11 @@ End Function
         Dim HighByte As Byte
         Dim LowByte As Byte
         Dim filesize As UInt32
-        Dim remaining As Double
+        Dim address As Double
         Dim obb() As byte
 
-        FileToSearch = System.IO.Path.GetFileName(filepath).ToUpper
-        Debug.Print("filename = "+FileToSearch+"   filepath="+filepath)
+        EntryFilename = System.IO.Path.GetFileName(filepath).ToUpper
+        Debug.Print("filename = "+EntryFilename+"   filepath="+filepath)
         Using PRGFile As New System.IO.FileStream(filepath, System.IO.FileMode.Open)         ' bij lezen (het bestand blijft behouden)
             filesize = PRGFile.Length
             PRGFile.Position = 0
@@ -528,8 +528,8 @@ End Function
                 ' Only the first 32 characters of the upper-cased name are sent. Shorter names are
                 ' padded with spaces (&H20).
                 For bb = 0 To 31
-                    If bb < FileToSearch.Length Then
-                        DataToDevice(bb + 3) = AscW(FileToSearch(bb))
+                    If bb < EntryFilename.Length Then
+                        DataToDevice(bb + 3) = AscW(EntryFilename(bb))
                     Else
                         DataToDevice(bb + 3) = &H20
                     End If
@@ -537,7 +537,7 @@ End Function
 
                 ' The 2 address bytes are included in filesize here, though only filesize-2 bytes
                 ' follow as data.
-                filesizeinblocks = Calculate_FilesizeSizeInBlocks(filesize,  &h3F)
+                filesizeinblocks = Calculate_FilesizeInBlocks(filesize,  &h3F)
                 ' GetBytes on a Long is little-endian, so obb(2), obb(1), obb(0) store the low 24
                 ' bits big-endian. 8184 = $001FF8 becomes $00,$1F,$F8.
                 obb = System.BitConverter.GetBytes(filesizeinblocks)
@@ -571,9 +571,9 @@ End Function
                 PF.Init ("Copying data to Cassiopei's Flash memory", loadaddress, endaddress)
                 PF.Show()
 
-                remaining = loadaddress
+                address = loadaddress
 
-                Do While (remaining < endaddress)
+                Do While (address < endaddress)
                     Application.DoEvents()
                     DataToDevice(0) = &H0
                     DataToDevice(1) = &H21
@@ -581,10 +581,10 @@ End Function
                     ' Each data packet carries 63 bytes at 2..64. The last packet is zero-filled,
                     ' which matches extra_padding.
                     For aa = 0 To 62
-                        If (remaining < endaddress) Then
+                        If (address < endaddress) Then
                             DataToDevice(2 + aa) = BRead.ReadByte()
-                            remaining = remaining + 1
-                            PF.Value(remaining)
+                            address = address + 1
+                            PF.Value(address)
 
                         Else
                             DataToDevice(2 + aa) = 0
@@ -606,7 +606,7 @@ End Function
     End Sub
     Public Sub Send_TAP_File(filepath As String, filetype As Byte, filecompress As Boolean)
         Dim aa As Byte
-        Dim FileToSearch As String
+        Dim EntryFilename As String
         Dim PF As frm_ProgressBar
         Dim filesizeinblocks As Long
         Dim bb As Byte
@@ -617,8 +617,8 @@ End Function
         Dim SourceFilesize As Long
         Dim obb() As byte
 
-        FileToSearch = System.IO.Path.GetFileName(filepath).ToUpper
-        Debug.Print("filename = "+FileToSearch+"   filepath="+filepath)
+        EntryFilename = System.IO.Path.GetFileName(filepath).ToUpper
+        Debug.Print("filename = "+EntryFilename+"   filepath="+filepath)
         If (frm_Main.clsTAP.Init_TAP_file(filepath, filecompress) = false) Then
             Exit Sub
         End If
@@ -650,14 +650,14 @@ End Function
                 DataToDevice(1) = &H20
                 DataToDevice(2) = filetype
                 For bb = 0 To 31
-                    If bb < FileToSearch.Length Then
-                        DataToDevice(bb + 3) = AscW(FileToSearch(bb))
+                    If bb < EntryFilename.Length Then
+                        DataToDevice(bb + 3) = AscW(EntryFilename(bb))
                     Else
                         DataToDevice(bb + 3) = &H20
                     End If
                 Next
 
-                filesizeinblocks = Calculate_FilesizeSizeInBlocks(filesize,  &h3F)
+                filesizeinblocks = Calculate_FilesizeInBlocks(filesize,  &h3F)
                 obb = System.BitConverter.GetBytes(filesizeinblocks)
                 DataToDevice(35) = obb(2)
                 DataToDevice(36) = obb(1)
@@ -730,7 +730,7 @@ End Function
 
     Public Sub Send_WAV_File(filepath As String)
         Dim aa As Byte
-        Dim FileToSearch As String
+        Dim EntryFilename As String
         Dim PF As frm_ProgressBar
         Dim filesizeinblocks As Long
         Dim bb As Byte
@@ -739,8 +739,8 @@ End Function
         Dim filesize As UInt32
         Dim obb() as byte
 
-        FileToSearch = System.IO.Path.GetFileName(filepath).ToUpper
-        Debug.Print("filename = "+FileToSearch+"   filepath="+filepath)
+        EntryFilename = System.IO.Path.GetFileName(filepath).ToUpper
+        Debug.Print("filename = "+EntryFilename+"   filepath="+filepath)
         Using WAVfile As New System.IO.FileStream(filepath, System.IO.FileMode.Open)         ' bij lezen (het bestand blijft behouden)
             filesize = WAVfile.Length
             WAVfile.Position = 0
@@ -757,14 +757,14 @@ End Function
                 DataToDevice(1) = &H20
                 DataToDevice(2) = &H05    ' filetype = 5 (WAV)
                 For bb = 0 To 31
-                    If bb < FileToSearch.Length Then
-                        DataToDevice(bb + 3) = AscW(FileToSearch(bb))
+                    If bb < EntryFilename.Length Then
+                        DataToDevice(bb + 3) = AscW(EntryFilename(bb))
                     Else
                         DataToDevice(bb + 3) = &H20
                     End If
                 Next
 
-                filesizeinblocks = Calculate_FilesizeSizeInBlocks(filesize,  &h3F)
+                filesizeinblocks = Calculate_FilesizeInBlocks(filesize,  &h3F)
                 obb = System.BitConverter.GetBytes(filesizeinblocks)
                 DataToDevice(35) = obb(2)
                 DataToDevice(36) = obb(1)
@@ -826,7 +826,7 @@ End Function
     End Sub
     Public Sub Send_DAT_File(filepath As String)
         Dim aa As Byte
-        Dim FileToSearch As String
+        Dim EntryFilename As String
         Dim PF As frm_ProgressBar
         Dim filesizeinblocks As Long
         Dim bb As Byte
@@ -835,8 +835,8 @@ End Function
         Dim filesize As UInt32
         Dim obb() As byte
 
-        FileToSearch = System.IO.Path.GetFileName(filepath).ToUpper
-        Debug.Print("filename = "+FileToSearch+"   filepath="+filepath)
+        EntryFilename = System.IO.Path.GetFileName(filepath).ToUpper
+        Debug.Print("filename = "+EntryFilename+"   filepath="+filepath)
         Using DATfile As New System.IO.FileStream(filepath, System.IO.FileMode.Open)         ' bij lezen (het bestand blijft behouden)
             filesize = DATfile.Length
             DATfile.Position = 0
@@ -851,14 +851,14 @@ End Function
                 DataToDevice(1) = &H20
                 DataToDevice(2) = &H06    ' filetype = 6 (DAT)
                 For bb = 0 To 31
-                    If bb < FileToSearch.Length Then
-                        DataToDevice(bb + 3) = AscW(FileToSearch(bb))
+                    If bb < EntryFilename.Length Then
+                        DataToDevice(bb + 3) = AscW(EntryFilename(bb))
                     Else
                         DataToDevice(bb + 3) = &H20
                     End If
                 Next
 
-                filesizeinblocks = Calculate_FilesizeSizeInBlocks(filesize,  &h3F)
+                filesizeinblocks = Calculate_FilesizeInBlocks(filesize,  &h3F)
                 obb = System.BitConverter.GetBytes(filesizeinblocks)
                 DataToDevice(35) = obb(2)
                 DataToDevice(36) = obb(1)
@@ -997,7 +997,7 @@ End Function
                 counter = counter + 1
             Catch ex As Exception
                 Debug.Print("Error: during buffer read")
-                Return (0UL)
+                Return (0)
             End Try
         Next
         ' The device answers &H23 with &H24, not with the command's own code.
@@ -1007,7 +1007,7 @@ End Function
             buf_Underflow = DataFromDevice(2)*256 + DataFromDevice(3)   ' bottem Value (loweest Value) of hits spread over 2 bytes
         Else
             MessageBox.Show("Virtual TAP file 'data package' transfer has not received the expected response of the slave device", "Problem during data transfer", MessageBoxButtons.OK)
-            Return (0UL)
+            Return (0)
         End If
         Return(counter)
     End Function
@@ -1110,7 +1110,7 @@ End Function
             filechains(fa, 1) = b1
             filechains(fa, 2) = b0
             filechains(fa, 3) = c
-            filechains(fa, 4) = 0        ' default, in next block we test if block is empty
+            filechains(fa, 4) = BlockStatus.undefined        ' default, in next block we test if block is empty
             PF.Value(fa)
             Application.DoEvents()
         Next
@@ -1137,7 +1137,7 @@ End Function
             ' A big-endian 24-bit count from reply bytes 38-40. Blocks 0 through this number
             ' inclusive are marked used, so it must not exceed 2048 or the index overflows the
             ' array.
-            startblockscanner = CInt(b2*&H10000+b1*&H100+b0)
+            startblockscanner = b2*&H10000+b1*&H100+b0
             Debug.Print("Systemfile is=" & startblockscanner)
             for fa = 0 to startblockscanner
                   filechains(fa, 4) = BlockStatus.used_by_file
@@ -1185,7 +1185,7 @@ End Function
             For fa = startblockscanner To 2047
                 ' A start block is one not yet classified whose flag byte has a nonzero low
                 ' nibble.
-                if (filechains(fa,4)=0) and ((filechains(fa,3) and &h0F) > 0) then
+                if (filechains(fa,4)=BlockStatus.undefined) and ((filechains(fa,3) and &h0F) > 0) then
                     ' is not an empty block and is not used yet
                     ' this block is not an empty block, thus first block of 1 or more files
                     ' start scanning for block 1 at the first block we identified and looking more blocks until we have all blocks
@@ -1233,11 +1233,11 @@ End Function
         ' At the end of the file system, the last file chain is terminated with 00 00 01 and next all blocks are filled
         ' with FF. Thus EVERY block must be used either by a model file, by the sysFS or by a datafile.
         ' There is a bug causing millions of empty blocks and we'll try to scan for these blocks. No idea how they get misplaced, though...
-        for blocktotal As Double = 0 to 2047
+        for blocktotal As Integer = 0 to 2047
             ' A block still undefined is neither system, empty nor reached by any chain, and is
             ' counted as orphaned.
-            if (filechains(CInt(blocktotal),4)=BlockStatus.undefined) then
-                fa = CInt(blocktotal * 4096)
+            if (filechains(blocktotal,4)=BlockStatus.undefined) then
+                fa = blocktotal * 4096
                 Debug.Print("Block " & blocktotal & " (" & fa.ToString("X6") & ") is an orphaned block")
                 problem_counter = problem_counter + 1
             end if
@@ -1246,11 +1246,11 @@ End Function
         If (problem_counter > 0) then
             If MessageBox.Show("Scan completed, " & problem_counter & " orphaned blocks found." & Chr(13) & Chr(10) & "Do you want to solve the problem and erase these blocks." & Chr(13) & Chr(10) & "This does not affect your currently installed files", "Scan results", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 ' erase all empty blocks we found
-                For blocktotal As Double = 0 To 2047
-                    If (filechains(CInt(blocktotal),4)=BlockStatus.undefined) Then
+                For blocktotal As Integer = 0 To 2047
+                    If (filechains(blocktotal,4)=BlockStatus.undefined) Then
                         DataToDevice(0) = 0
                         DataToDevice(1) = &HF1
-                        fa = CInt(blocktotal * 4096)
+                        fa = blocktotal * 4096
                         bbb = BitConverter.GetBytes(fa)
                         ' Only the top two address bytes are sent, because a block start always
                         ' has a zero low byte. Block 5 = $005000 sends $00,$50.
