@@ -272,8 +272,7 @@ Public Class cls_USB_CPIO
                 ' The name is the 32 bytes at reply indices 3 to 34, space-padded by the upload
                 ' methods.
                 For ix = 0 To 31
-                    Dim location As Int32 = ix + 3
-                    overall_string = overall_string & ASCII_table(DataFromDevice(location))
+                    overall_string = overall_string & ASCII_table(DataFromDevice(ix + 3))
                 Next
                 Dim filesize As Int32
                 ' Bytes 35 to 37 are the stored size in bytes, most significant first; the upload
@@ -512,19 +511,19 @@ Public Class cls_USB_CPIO
                 ' counted. E.g. start $1000 and a 102-byte file give end $1064 for 100 data bytes.
                 Dim endadr_64k As UInt32 = CUInt(startadr_64k + filesize - 2)
 
-                Dim total_blocks_long As UInt32
+                Dim number_of_packets As UInt32
                 Dim extra_padding As UInt32
 
                 ' Rounds the payload up to whole 63-byte packets; e.g. 1000 bytes need 16 packets,
                 ' leaving 8 padding bytes.
                 If ((endadr_64k - startadr_64k) Mod 63) = 0 Then
-                    total_blocks_long = CUInt((endadr_64k - startadr_64k) \ 63)
+                    number_of_packets = CUInt((endadr_64k - startadr_64k) \ 63)
                 Else
-                    total_blocks_long = CUInt((endadr_64k - startadr_64k) \ 63 + 1)
+                    number_of_packets = CUInt((endadr_64k - startadr_64k) \ 63 + 1)
                 End If
-                Debug.Print("Transmitting the file using " & total_blocks_long & " packages of " & 63 & " bytes each")
+                Debug.Print("Transmitting the file using " & number_of_packets & " packages of " & 63 & " bytes each")
 
-                extra_padding = CUInt(total_blocks_long * 63 - (endadr_64k - startadr_64k))
+                extra_padding = CUInt(number_of_packets * 63 - (endadr_64k - startadr_64k))
                 Debug.Print("number of extra bytes added to the file (extra_padding bytes) are " & extra_padding)
 
                 'send the file info package
@@ -542,16 +541,16 @@ Public Class cls_USB_CPIO
                         DataToDevice(a + 3) = 32
                     End If
                 Next
-                Dim number_of_blocks As Long
+                Dim filesize_in_blocks As Long
                 ' Example: a 1002-byte file with 8 padding bytes gives 1054, which is sent as 4092
                 ' and listed by Read_FileInfo as 1 block.
                 If ((filesize + 44 + extra_padding) Mod 4092) = 0 Then
-                    number_of_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
+                    filesize_in_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
                 Else
-                    number_of_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
+                    filesize_in_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
                 End If
-                Dim ByteArray() As Byte = BitConverter.GetBytes(number_of_blocks)
-                Debug.Print("The number of used blocks =" & number_of_blocks / 4092)
+                Dim ByteArray() As Byte = BitConverter.GetBytes(filesize_in_blocks)
+                Debug.Print("The number of used blocks =" & filesize_in_blocks / 4092)
                 ' The size goes out most significant byte first, the order Read_FileInfo reads it
                 ' back in. Bytes above the lowest three are dropped.
                 DataToDevice(35) = ByteArray(2)
@@ -686,17 +685,17 @@ Public Class cls_USB_CPIO
                 Debug.Print("TAP file input filesize =" & filesize)
                 frm_Main.ProgressBar1.Maximum = CInt(filesize)
 
-                Dim total_blocks_long As UInt32
+                Dim number_of_packets As UInt32
                 Dim extra_padding As UInt32
 
                 If ((filesize) Mod 63) = 0 Then
-                    total_blocks_long = CUInt((filesize) \ 63)
+                    number_of_packets = CUInt((filesize) \ 63)
                 Else
-                    total_blocks_long = CUInt((filesize) \ 63 + 1)
+                    number_of_packets = CUInt((filesize) \ 63 + 1)
                 End If
-                Debug.Print("Transmitting the file using " & total_blocks_long & " packages of " & 63 & " bytes each")
+                Debug.Print("Transmitting the file using " & number_of_packets & " packages of " & 63 & " bytes each")
 
-                extra_padding = CUInt(total_blocks_long * 63 - (filesize))
+                extra_padding = CUInt(number_of_packets * 63 - (filesize))
                 Debug.Print("number of extra bytes added to the file (extra_padding bytes) are " & extra_padding)
 
                 'send the file info package
@@ -713,14 +712,14 @@ Public Class cls_USB_CPIO
                     End If
                 Next
 
-                Dim number_of_blocks As Long
+                Dim filesize_in_blocks As Long
                 If ((filesize + 44 + extra_padding) Mod 4092) = 0 Then
-                    number_of_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
+                    filesize_in_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
                 Else
-                    number_of_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
+                    filesize_in_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
                 End If
-                Dim ByteArray() As Byte = BitConverter.GetBytes(number_of_blocks)
-                Debug.Print("The number of used blocks =" & number_of_blocks / 4092)
+                Dim ByteArray() As Byte = BitConverter.GetBytes(filesize_in_blocks)
+                Debug.Print("The number of used blocks =" & filesize_in_blocks / 4092)
                 DataToDevice(35) = ByteArray(2)
                 DataToDevice(36) = ByteArray(1)
                 DataToDevice(37) = ByteArray(0)
@@ -798,17 +797,17 @@ Public Class cls_USB_CPIO
                 Debug.Print("WAV file input filesize =" & filesize)
                 frm_Main.ProgressBar1.Maximum = CInt(filesize)
 
-                Dim total_blocks_long As UInt32
+                Dim number_of_packets As UInt32
                 Dim extra_padding As UInt32
 
                 If ((filesize) Mod 63) = 0 Then
-                    total_blocks_long = CUInt((filesize) \ 63)
+                    number_of_packets = CUInt((filesize) \ 63)
                 Else
-                    total_blocks_long = CUInt((filesize) \ 63 + 1)
+                    number_of_packets = CUInt((filesize) \ 63 + 1)
                 End If
-                Debug.Print("Transmitting the file using " & total_blocks_long & " packages of " & 63 & " bytes each")
+                Debug.Print("Transmitting the file using " & number_of_packets & " packages of " & 63 & " bytes each")
 
-                extra_padding = CUInt(total_blocks_long * 63 - (filesize))
+                extra_padding = CUInt(number_of_packets * 63 - (filesize))
                 Debug.Print("number of extra bytes added to the file (extra_padding bytes) are " & extra_padding)
 
                 'send the file info package
@@ -825,14 +824,14 @@ Public Class cls_USB_CPIO
                     End If
                 Next
 
-                Dim number_of_blocks As Long
+                Dim filesize_in_blocks As Long
                 If ((filesize + 44 + extra_padding) Mod 4092) = 0 Then
-                    number_of_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
+                    filesize_in_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
                 Else
-                    number_of_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
+                    filesize_in_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
                 End If
-                Dim ByteArray() As Byte = BitConverter.GetBytes(number_of_blocks)
-                Debug.Print("The number of used blocks =" & number_of_blocks / 4092)
+                Dim ByteArray() As Byte = BitConverter.GetBytes(filesize_in_blocks)
+                Debug.Print("The number of used blocks =" & filesize_in_blocks / 4092)
                 DataToDevice(35) = ByteArray(2)
                 DataToDevice(36) = ByteArray(1)
                 DataToDevice(37) = ByteArray(0)
@@ -923,17 +922,17 @@ Public Class cls_USB_CPIO
                 Debug.Print("DAT file input filesize =" & filesize)
                 frm_Main.ProgressBar1.Maximum = CInt(filesize)
 
-                Dim total_blocks_long As UInt32
+                Dim number_of_packets As UInt32
                 Dim extra_padding As UInt32
 
                 If ((filesize) Mod 63) = 0 Then
-                    total_blocks_long = CUInt((filesize) \ 63)
+                    number_of_packets = CUInt((filesize) \ 63)
                 Else
-                    total_blocks_long = CUInt((filesize) \ 63 + 1)
+                    number_of_packets = CUInt((filesize) \ 63 + 1)
                 End If
-                Debug.Print("Transmitting the file using " & total_blocks_long & " packages of " & 63 & " bytes each")
+                Debug.Print("Transmitting the file using " & number_of_packets & " packages of " & 63 & " bytes each")
 
-                extra_padding = CUInt(total_blocks_long * 63 - (filesize))
+                extra_padding = CUInt(number_of_packets * 63 - (filesize))
                 Debug.Print("number of extra bytes added to the file (extra_padding bytes) are " & extra_padding)
 
                 'send the file info package
@@ -950,14 +949,14 @@ Public Class cls_USB_CPIO
                     End If
                 Next
 
-                Dim number_of_blocks As Long
+                Dim filesize_in_blocks As Long
                 If ((filesize + 44 + extra_padding) Mod 4092) = 0 Then
-                    number_of_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
+                    filesize_in_blocks = (filesize + 44 + extra_padding) \ 4092 * 4092
                 Else
-                    number_of_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
+                    filesize_in_blocks = ((filesize + 44 + extra_padding) \ 4092 + 1) * 4092
                 End If
-                Dim ByteArray() As Byte = BitConverter.GetBytes(number_of_blocks)
-                Debug.Print("The number of used blocks =" & number_of_blocks / 4092)
+                Dim ByteArray() As Byte = BitConverter.GetBytes(filesize_in_blocks)
+                Debug.Print("The number of used blocks =" & filesize_in_blocks / 4092)
                 DataToDevice(35) = ByteArray(2)
                 DataToDevice(36) = ByteArray(1)
                 DataToDevice(37) = ByteArray(0)
