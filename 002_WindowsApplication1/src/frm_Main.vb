@@ -146,7 +146,7 @@ Public Class frm_Main
     ''' Returns the length in bytes as a Double. FileInfo.Length throws when the file does not
     ''' exist.
     ''' </summary>
-    Function GetFilesizeSize(filename As String) As Double
+    Function GetFilesize(filename As String) As Double
 
         Dim Info As New IO.FileInfo(filename)
         ' Return with filesize in bytes
@@ -294,7 +294,7 @@ Public Class frm_Main
     Private Sub Read_Flash_Directory()
 
 
-        Dim int_totalbytesfound As Integer
+        Dim int_totalblocksfound As Integer
 
         '
         ' *****************************************************************************************************************
@@ -312,15 +312,15 @@ Public Class frm_Main
 
         ' The order of the type codes here fixes the order of rows in the list box. Each call
         ' restarts its two-digit index at 00, so the index is only unique within one type.
-        int_totalbytesfound = Read_Flash_Directory_files_of_type(1)
+        int_totalblocksfound = Read_Flash_Directory_files_of_type(1)
 
-        int_totalbytesfound = int_totalbytesfound + Read_Flash_Directory_files_of_type(3)
-        int_totalbytesfound = int_totalbytesfound + Read_Flash_Directory_files_of_type(16)
-        int_totalbytesfound = int_totalbytesfound + Read_Flash_Directory_files_of_type(2)
-        int_totalbytesfound = int_totalbytesfound + Read_Flash_Directory_files_of_type(4)
-        int_totalbytesfound = int_totalbytesfound + Read_Flash_Directory_files_of_type(5)
-        int_totalbytesfound = int_totalbytesfound + Read_Flash_Directory_files_of_type(6)
-        int_totalbytesfound = int_totalbytesfound + Read_Flash_Directory_files_of_type(32)
+        int_totalblocksfound = int_totalblocksfound + Read_Flash_Directory_files_of_type(3)
+        int_totalblocksfound = int_totalblocksfound + Read_Flash_Directory_files_of_type(16)
+        int_totalblocksfound = int_totalblocksfound + Read_Flash_Directory_files_of_type(2)
+        int_totalblocksfound = int_totalblocksfound + Read_Flash_Directory_files_of_type(4)
+        int_totalblocksfound = int_totalblocksfound + Read_Flash_Directory_files_of_type(5)
+        int_totalblocksfound = int_totalblocksfound + Read_Flash_Directory_files_of_type(6)
+        int_totalblocksfound = int_totalblocksfound + Read_Flash_Directory_files_of_type(32)
 
         ' The free space comes back in 4096-byte blocks.
         Dim int_freespace As Integer = USB_CPIO.Read_RemainingSpace
@@ -339,12 +339,12 @@ Public Class frm_Main
         ' ********** If the total number of used blocks =/= the number of blocks used, or in other words: If used space <> (2048 - free space) then we could have a problem
         '           This is not necessary but most likely it is caused by an application that aborted the file transfer
         '
-        If 2048 - int_totalbytesfound <> int_freespace Then
+        If 2048 - int_totalblocksfound <> int_freespace Then
 
             '
             ' **** Display warning message on screen
             '
-            txt_Status.Text = txt_Status.Text & vbNewLine & "ATTENTION: filesystem contains incomplete file(s) (calc=" & 2048 - int_totalbytesfound & ", real=" & int_freespace & ")"
+            txt_Status.Text = txt_Status.Text & vbNewLine & "ATTENTION: filesystem contains incomplete file(s) (calc=" & 2048 - int_totalblocksfound & ", real=" & int_freespace & ")"
 
             '
             ' **** Ask user if he wants as to identify the incorrect file
@@ -377,10 +377,10 @@ Public Class frm_Main
         ' Lists every file of one type. Returns the sum of the leading number of each entry. The
         ' first request passes 0, each later request passes 1, and an empty string ends the list.
         Dim str_fileinfo As String        ' to hold the complete file information: filename, size, etc....
-        Dim int_totalbytesfound As Integer
+        Dim int_totalblocksfound As Integer
         Dim int_fileindex As Integer
         Dim byt_filecounter As Byte
-        int_totalbytesfound = 0
+        int_totalblocksfound = 0
         int_fileindex = 0
 
 
@@ -401,7 +401,7 @@ Public Class frm_Main
                 int_fileindex = int_fileindex + 1
                 ' Val takes only the leading number of the entry and gives 0 when the entry does
                 ' not start with a digit.
-                int_totalbytesfound = Val(str_fileinfo)
+                int_totalblocksfound = Val(str_fileinfo)
 
 
                 ' ************************** Read all further files of this file type (file type 1 holds a single file)
@@ -417,7 +417,7 @@ Public Class frm_Main
                         Else
                             ListBox_FlashFiles.Items.Add(int_fileindex.ToString("X2") & "   " & str_fileinfo)
                             int_fileindex = int_fileindex + 1
-                            int_totalbytesfound = int_totalbytesfound + Val(str_fileinfo)
+                            int_totalblocksfound = int_totalblocksfound + Val(str_fileinfo)
 
                         End If
                         ' Redrawn per entry so rows show up while the device is still answering.
@@ -434,9 +434,9 @@ Public Class frm_Main
         End Try
         '
         ' *****************************************************************************************************************************************
-        ' ********************** Return byte counter
+        ' ********************** Return block counter
         '
-        Return int_totalbytesfound
+        Return int_totalblocksfound
 
     End Function
     Private Sub btn_EraseSystemFileArea_Click(sender As Object, e As EventArgs)
@@ -509,11 +509,11 @@ Public Class frm_Main
 
             ' *****************************************************************************************************************************************
             ' ********** Check if file fits on the Flash
-            If FreeSpaceOnCassiopei < GetFilesizeSize(OpenFileDialog.FileName) Then
+            If FreeSpaceOnCassiopei < GetFilesize(OpenFileDialog.FileName) Then
                 ' Compared in bytes against the free-block total times 4096.
                 Debug.Print("Size of selected file exceeds free space on Cassiopei's flash memory")
                 MessageBox.Show("The Cassiopei has not enough flash available to store the file." & vbNewLine &
-                                "Filesize: " & GetFilesizeSize(OpenFileDialog.FileName) & " bytes, " &
+                                "Filesize: " & GetFilesize(OpenFileDialog.FileName) & " bytes, " &
                                 "available space: " & FreeSpaceOnCassiopei & " bytes",
                                 "File transfer failed",
                                 Windows.Forms.MessageBoxButtons.OK,
@@ -576,7 +576,7 @@ Public Class frm_Main
                         Try
                             ' Type 2 is the default for a .PRG. It becomes 16 only when the user
                             ' agrees and no type-16 file exists.
-                            Dim int_configprogram As Byte = 2
+                            Dim byt_filetype As Byte = 2
                             ' ********** Look for existing configuration program 
                             If Read_Flash_Directory_files_of_type(16) = 0 Then
                                 ' no configuration program present, so ask the user if this file is the configuration program
@@ -586,7 +586,7 @@ Public Class frm_Main
                                                    MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                                     ' Type 16 is the type Read_Flash_Directory lists and that the
                                     ' lookup above tests for.
-                                    int_configprogram = 16
+                                    byt_filetype = 16
                                 End If
 
                             End If
@@ -596,7 +596,7 @@ Public Class frm_Main
                             StartTime = time.Ticks
                             ' The lookup above also added rows to the list box. The closing
                             ' Read_Flash_Directory clears and rebuilds it.
-                            USB_CPIO.Send_user_File(OpenFileDialog.FileName, int_configprogram)
+                            USB_CPIO.Send_user_File(OpenFileDialog.FileName, byt_filetype)
                         Catch ex As Exception
                             MsgBox("User file transfer error")
                         End Try
@@ -666,17 +666,17 @@ Public Class frm_Main
             time = TimeOfDay
             Dim EndTime As Long
             EndTime = time.Ticks
-            Dim Dif_sec As Long
-            Dim Byte_count As Integer
+            Dim Dif_ticks As Long
+            Dim Bytes_per_sec As Integer
             ' TimeOfDay carries only the time, so a transfer across midnight gives a negative
             ' difference and takes the "could not be determined" branch.
-            Dif_sec = EndTime - StartTime
-            If Dif_sec > 0 Then
+            Dif_ticks = EndTime - StartTime
+            If Dif_ticks > 0 Then
                 ' Ticks are 100 ns, so 10,000,000 ticks is one second. E.g. 50,000 bytes in
                 ' 25,000,000 ticks (2.5 s) gives 20,000 bytes/sec. The Double result is rounded
                 ' into the Integer.
-                Byte_count = GetFilesizeSize(OpenFileDialog.FileName) / (Dif_sec / 10000000)
-                Debug.Print("Transfer rate was " & Byte_count & " bytes/sec")
+                Bytes_per_sec = GetFilesize(OpenFileDialog.FileName) / (Dif_ticks / 10000000)
+                Debug.Print("Transfer rate was " & Bytes_per_sec & " bytes/sec")
             Else
                 Debug.Print("Transfer rate could not be determined")
             End If
@@ -708,8 +708,7 @@ Public Class frm_Main
 
         Dim str_selectedtype As String
         ' SelectedItem must not be Nothing. This button is only enabled while a row is selected.
-        ' temp is an Object, so Remove is late bound and needs Option Strict Off.
-        Dim temp As Object = ListBox_FlashFiles.SelectedItem
+        ' SelectedItem is an Object, so Remove is late bound and needs Option Strict Off.
         Dim firstaddress As UInt32
         Dim firstaddressstring As String
         ' Column layout the parsing below relies on. Each list row is a two-digit hex index plus
@@ -717,7 +716,7 @@ Public Class frm_Main
         ' filename at 19 (32 characters), first address at 58 (4 hex digits), last address at 64
         ' (4 hex digits), file type at 71 (15 characters). Changing the prefix written in
         ' Read_Flash_Directory_files_of_type shifts all of these offsets.
-        Dim stradd As String = temp.Remove(0, 5)
+        Dim str_selectedentry As String = ListBox_FlashFiles.SelectedItem.Remove(0, 5)
 
         '****************
         '***   get type, name and start and end address from listbox
@@ -770,9 +769,9 @@ Public Class frm_Main
             SaveFileDialog.Filter = "Programs and games (*.PRG)|*.PRG|All files (*.*)|*.*"
             If SaveFileDialog.ShowDialog() = DialogResult.OK Then
                 Debug.Print("Extracting file from Cassiopei and saving to PC disk path: " & SaveFileDialog.FileName)
-                ' stradd is the device entry without the 5-character index prefix, the same text
-                ' Delete_file receives.
-                USB_CPIO.Extract_file(stradd, SaveFileDialog.FileName, firstaddress, lastaddress)
+                ' str_selectedentry is the device entry without the 5-character index prefix, the
+                ' same text Delete_file receives.
+                USB_CPIO.Extract_file(str_selectedentry, SaveFileDialog.FileName, firstaddress, lastaddress)
             End If
         End If
         Buttons_Enable()
@@ -781,14 +780,14 @@ Public Class frm_Main
     Private Sub btn_DeleteFile_Click(sender As Object, e As EventArgs) Handles btn_DeleteFile.Click
 
         ' Strip the 5-character index prefix so the device receives its own entry text.
-        Dim str_selectedfilename As String = ListBox_FlashFiles.SelectedItem.Remove(0, 5)
+        Dim str_selectedentry As String = ListBox_FlashFiles.SelectedItem.Remove(0, 5)
 
         If MessageBox.Show("Are you sure you want to delete this file from flash?",
             "Delete file from flash chip",
             Windows.Forms.MessageBoxButtons.YesNo,
             MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Buttons_Disable()
-            USB_CPIO.Delete_file(str_selectedfilename)
+            USB_CPIO.Delete_file(str_selectedentry)
             Buttons_Enable()
             ' Set False before the directory read so that its Disable/Enable pair saves and
             ' restores False. The row it referred to is gone after the refresh.
@@ -993,7 +992,7 @@ Public Class frm_Main
     ' *****************************************************************************************************************************************
     ' **** User selects file from Cassiopei flash
     '
-    Private Sub ListBox_CPIO_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox_FlashFiles.SelectedIndexChanged
+    Private Sub ListBox_FlashFiles_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox_FlashFiles.SelectedIndexChanged
         ' -1 means no row is selected, for example after the list was cleared.
         If ListBox_FlashFiles.SelectedIndex = -1 Then
             btn_DeleteFile.Enabled = False
