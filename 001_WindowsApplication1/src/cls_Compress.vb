@@ -24,7 +24,7 @@ Public Class cls_Compress
         Dim dBytes() As Byte 'dynamic array
         Dim file_size As Long
         Dim fp As Long ' file pointer in orikginal file
-        Dim use_comp As Boolean
+        Dim no_escapecode As Boolean
         Dim frm As frm_ProgressBar
 
         CompressionFactor = "could not be compressed" ' Lege als Standard
@@ -33,7 +33,7 @@ Public Class cls_Compress
 
 #Region "find escape code"
             file_size = filestream.Length
-            use_comp = True
+            no_escapecode = True
             ' Takes the highest byte value that never occurs after the 20-byte header.
             For x = 255 To 0 Step -1
 
@@ -51,13 +51,13 @@ Public Class cls_Compress
                 If n = 0 Then
                     Debug.Print("value 0x" & x.ToString("X2") & " is not found in file and therefore suited for use as an escape code.")
                     Escapecode = x ' nimm den Wert
-                    use_comp = False
+                    no_escapecode = False
                     Exit For
                 End If
             Next
 #End Region
 
-            If use_comp = True Then
+            If no_escapecode = True Then
                 MessageBox.Show("This file cannot be compressed. No suitable escape code could be found.", "TAP file could not be compressed", MessageBoxButtons.OK)
                 ' Returns False without creating the output file.
                 Exit Function

@@ -28,7 +28,6 @@ Public Class cls_TAP_file
         Dim I As Double
         Dim ii As Integer
         Dim ProgressForm As frm_ProgressBar
-        Dim w As Byte, v As Byte, u As Byte
         Dim retval As Boolean
         Dim vers As Byte, mach As Byte, vids As Byte, escap As Byte
         Dim textstring As String

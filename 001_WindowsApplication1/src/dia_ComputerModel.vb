@@ -8,8 +8,8 @@ Public Class dia_ComputerModel
 
     Private Sub dia_ComputerModel_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         cmb_SettingComputerModel.Items.Clear()
-        For Each ComputerModeliesa As String In ComputerModelDefinition
-            cmb_SettingComputerModel.Items.Add(ComputerModeliesa) 'fill the combobox with all our items
+        For Each ComputerModel As String In ComputerModelDefinition
+            cmb_SettingComputerModel.Items.Add(ComputerModel) 'fill the combobox with all our items
         Next
         CompModel = My.Settings.byt_CompmodelSuggestion
         ' The saved value must be below the item count, or this throws. Setting it also raises
