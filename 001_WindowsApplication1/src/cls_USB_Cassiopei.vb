@@ -504,7 +504,7 @@ End Function
         Dim LowByte As Byte
         Dim filesize As UInt32
         Dim address As Double
-        Dim obb() As byte
+        Dim sizebytes() As byte
 
         EntryFilename = System.IO.Path.GetFileName(filepath).ToUpper
         Debug.Print("filename = "+EntryFilename+"   filepath="+filepath)
@@ -538,12 +538,12 @@ End Function
                 ' The 2 address bytes are included in filesize here, though only filesize-2 bytes
                 ' follow as data.
                 filesizeinblocks = Calculate_FilesizeInBlocks(filesize,  &h3F)
-                ' GetBytes on a Long is little-endian, so obb(2), obb(1), obb(0) store the low 24
-                ' bits big-endian. 8184 = $001FF8 becomes $00,$1F,$F8.
-                obb = System.BitConverter.GetBytes(filesizeinblocks)
-                DataToDevice(35) = obb(2)
-                DataToDevice(36) = obb(1)
-                DataToDevice(37) = obb(0)
+                ' GetBytes on a Long is little-endian, so sizebytes(2), sizebytes(1), sizebytes(0)
+                ' store the low 24 bits big-endian. 8184 = $001FF8 becomes $00,$1F,$F8.
+                sizebytes = System.BitConverter.GetBytes(filesizeinblocks)
+                DataToDevice(35) = sizebytes(2)
+                DataToDevice(36) = sizebytes(1)
+                DataToDevice(37) = sizebytes(0)
                 DataToDevice(38) = FileTimeandDate.Year \ 100
                 DataToDevice(39) = FileTimeandDate.Year Mod 100
                 DataToDevice(40) = FileTimeandDate.Month
@@ -615,7 +615,7 @@ End Function
         Dim filesize As UInt32
         Dim compressed As Boolean
         Dim SourceFilesize As Long
-        Dim obb() As byte
+        Dim sizebytes() As byte
 
         EntryFilename = System.IO.Path.GetFileName(filepath).ToUpper
         Debug.Print("filename = "+EntryFilename+"   filepath="+filepath)
@@ -658,10 +658,10 @@ End Function
                 Next
 
                 filesizeinblocks = Calculate_FilesizeInBlocks(filesize,  &h3F)
-                obb = System.BitConverter.GetBytes(filesizeinblocks)
-                DataToDevice(35) = obb(2)
-                DataToDevice(36) = obb(1)
-                DataToDevice(37) = obb(0)
+                sizebytes = System.BitConverter.GetBytes(filesizeinblocks)
+                DataToDevice(35) = sizebytes(2)
+                DataToDevice(36) = sizebytes(1)
+                DataToDevice(37) = sizebytes(0)
 
                 DataToDevice(38) = FileTimeandDate.Year \ 100
                 DataToDevice(39) = FileTimeandDate.Year Mod 100
@@ -676,16 +676,16 @@ End Function
                     ' the two apart. Bytes 47-49 carry the uncompressed size big-endian.
                     DataToDevice(45) = &HC0
                     DataToDevice(46) = frm_Main.clsTAP.Escapecode
-                    obb = System.BitConverter.GetBytes(SourceFilesize)
+                    sizebytes = System.BitConverter.GetBytes(SourceFilesize)
                 Else
                     DataToDevice(45) = 1
                     DataToDevice(46) = 1
-                    obb = System.BitConverter.GetBytes(SourceFilesize)
+                    sizebytes = System.BitConverter.GetBytes(SourceFilesize)
                 end if
 
-                DataToDevice(47) = obb(2)
-                DataToDevice(48) = obb(1)
-                DataToDevice(49) = obb(0)
+                DataToDevice(47) = sizebytes(2)
+                DataToDevice(48) = sizebytes(1)
+                DataToDevice(49) = sizebytes(0)
                 DataToDevice(50) = 0
 
                 If (SendDataToDevice() And GetDataFromDevice() And (DataFromDevice(1) = &H20)) Then
@@ -737,7 +737,7 @@ End Function
         Dim counter As UInt32
         Dim FileTimeandDate As DateTime = DateTime.Now
         Dim filesize As UInt32
-        Dim obb() as byte
+        Dim sizebytes() as byte
 
         EntryFilename = System.IO.Path.GetFileName(filepath).ToUpper
         Debug.Print("filename = "+EntryFilename+"   filepath="+filepath)
@@ -765,10 +765,10 @@ End Function
                 Next
 
                 filesizeinblocks = Calculate_FilesizeInBlocks(filesize,  &h3F)
-                obb = System.BitConverter.GetBytes(filesizeinblocks)
-                DataToDevice(35) = obb(2)
-                DataToDevice(36) = obb(1)
-                DataToDevice(37) = obb(0)
+                sizebytes = System.BitConverter.GetBytes(filesizeinblocks)
+                DataToDevice(35) = sizebytes(2)
+                DataToDevice(36) = sizebytes(1)
+                DataToDevice(37) = sizebytes(0)
                 DataToDevice(38) = FileTimeandDate.Year \ 100
                 DataToDevice(39) = FileTimeandDate.Year Mod 100
                 DataToDevice(40) = FileTimeandDate.Month
@@ -833,7 +833,7 @@ End Function
         Dim counter As UInt32
         Dim FileTimeandDate As DateTime = DateTime.Now
         Dim filesize As UInt32
-        Dim obb() As byte
+        Dim sizebytes() As byte
 
         EntryFilename = System.IO.Path.GetFileName(filepath).ToUpper
         Debug.Print("filename = "+EntryFilename+"   filepath="+filepath)
@@ -859,10 +859,10 @@ End Function
                 Next
 
                 filesizeinblocks = Calculate_FilesizeInBlocks(filesize,  &h3F)
-                obb = System.BitConverter.GetBytes(filesizeinblocks)
-                DataToDevice(35) = obb(2)
-                DataToDevice(36) = obb(1)
-                DataToDevice(37) = obb(0)
+                sizebytes = System.BitConverter.GetBytes(filesizeinblocks)
+                DataToDevice(35) = sizebytes(2)
+                DataToDevice(36) = sizebytes(1)
+                DataToDevice(37) = sizebytes(0)
                 DataToDevice(38) = FileTimeandDate.Year \ 100
                 DataToDevice(39) = FileTimeandDate.Year Mod 100
                 DataToDevice(40) = FileTimeandDate.Month
@@ -874,10 +874,10 @@ End Function
                 DataToDevice(46) = &H80
                 ' The real length goes into 47-49 big-endian, where Read_FileInfo case 6 reads it
                 ' back as RealSize.
-                obb = System.BitConverter.GetBytes(DATfile.Length)
-                DataToDevice(47) = obb(2)
-                DataToDevice(48) = obb(1)
-                DataToDevice(49) = obb(0)
+                sizebytes = System.BitConverter.GetBytes(DATfile.Length)
+                DataToDevice(47) = sizebytes(2)
+                DataToDevice(48) = sizebytes(1)
+                DataToDevice(49) = sizebytes(0)
                 DataToDevice(50) = &H80
                 If (SendDataToDevice() And GetDataFromDevice() And (DataFromDevice(1) = &H20)) Then
                 Else
@@ -1018,7 +1018,7 @@ End Function
         Dim filesize As UInt32
         Dim counter As Long
         Dim PF As frm_ProgressBar
-        Dim ubb() As Byte
+        Dim adrbytes() As Byte
 
         Using data_file As New System.IO.FileStream(filepath, System.IO.FileMode.Open)       ' bestand blijft behouden
             filesize = data_file.Length
@@ -1033,12 +1033,12 @@ End Function
                     ' Each packet addresses flash by the file offset of its first byte, 24-bit
                     ' big-endian at 2-4, followed by 58 data bytes at 5..62. The second packet
                     ' goes to $00003A. Offsets above $FFFFFF do not fit.
-                    ubb = BitConverter.GetBytes(counter)
+                    adrbytes = BitConverter.GetBytes(counter)
                     DataToDevice(0) = &H0
                     DataToDevice(1) = &H42
-                    DataToDevice(2) = ubb(2)
-                    DataToDevice(3) = ubb(1)
-                    DataToDevice(4) = ubb(0)
+                    DataToDevice(2) = adrbytes(2)
+                    DataToDevice(3) = adrbytes(1)
+                    DataToDevice(4) = adrbytes(0)
 
                     for aa = 0 to 57
                         if (counter < filesize) then
@@ -1082,7 +1082,7 @@ End Function
         Dim fa_cnt As Integer
         Dim tempblock as integer
         Dim problem_counter As Integer
-        dim bbb() as byte
+        dim adrbytes() as byte
 
 
         PF = New frm_ProgressBar()
@@ -1094,9 +1094,9 @@ End Function
             ' Byte4 (MSB1) geeft aan of het een next block of een last block betreft
             ' MSB1 = 0 -> laatste block
             ' MSB! = 1-> volgend (next) block
-            bbb = BitConverter.GetBytes(fa*4096)
+            adrbytes = BitConverter.GetBytes(fa*4096)
             ' fa*4096 as a big-endian 24-bit address. Block 3 reads $003000, which is 0,$30,0.
-            ret = Read_32Bytes_From_Flash(bbb(2), bbb(1), bbb(0))
+            ret = Read_32Bytes_From_Flash(adrbytes(2), adrbytes(1), adrbytes(0))
             If (ret = False) Then
                 PF.Dispose()
                 Exit Sub
@@ -1251,11 +1251,11 @@ End Function
                         DataToDevice(0) = 0
                         DataToDevice(1) = &HF1
                         fa = blocktotal * 4096
-                        bbb = BitConverter.GetBytes(fa)
+                        adrbytes = BitConverter.GetBytes(fa)
                         ' Only the top two address bytes are sent, because a block start always
                         ' has a zero low byte. Block 5 = $005000 sends $00,$50.
-                        DataToDevice(2) = bbb(2)
-                        DataToDevice(3) = bbb(1)
+                        DataToDevice(2) = adrbytes(2)
+                        DataToDevice(3) = adrbytes(1)
                         If Not (SendDataToDevice() And GetDataFromDevice() And (DataFromDevice(1) = &HF1)) Then
                             MessageBox.Show("Erase block command has not received the expected response of the slave device", "Aborting operation", MessageBoxButtons.OK)
                             Exit Sub
@@ -1374,10 +1374,10 @@ End Function
         DataToDevice(0) = 0
         DataToDevice(1) = &H74             ' command= <74>
         ' Only the low 24 bits of pos are sent, big-endian. $012345 becomes $01,$23,$45.
-        Dim obb() As Byte = System.BitConverter.GetBytes(pos)
-        DataToDevice(2) = obb(2)
-        DataToDevice(3) = obb(1)
-        DataToDevice(4) = obb(0)
+        Dim posbytes() As Byte = System.BitConverter.GetBytes(pos)
+        DataToDevice(2) = posbytes(2)
+        DataToDevice(3) = posbytes(1)
+        DataToDevice(4) = posbytes(0)
         SendDataToDevice()
     End Sub
 
